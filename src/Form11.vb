@@ -180,6 +180,8 @@ Public Class Form11
             ' give patterns 2 to 5 (10% each).
             moncase = i.Next(0, 10)
             Dim l As Integer
+            ' Only moncases 2 to 5 accept a decimal answer; they set kota4 = 100 again below.
+            kota4 = 0
             Select Case moncase
                 Case 0 To 3 'ax+b=c
                     moncase = 0
@@ -279,6 +281,8 @@ Public Class Form11
                             kota3 = fa2 * -1
                         End If
                     End If
+                    syof = fa1
+                    syod = da1
                     kota4 = 100
                     ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
                     sdis1 = 100
@@ -427,7 +431,7 @@ Public Class Form11
                         da1u = i.Next(1, 10) * -1
                     End If
                     da1s = i.Next(2, 10)
-                    If Math.Abs(fa1u) = fa1s Then
+                    If Math.Abs(da1u) = da1s Then
                         da1s = da1s + 1
                     End If
                     yaku = 1

@@ -934,6 +934,8 @@ Public Class Form16
     ''' PictureBox6–26 makes Controls return Nothing and these lines throw.
     ''' </summary>
     Sub syokiti()
+        Label1.Text = ""
+        Label2.Text = ""
         Label4.Text = "" '初期化
         Label4.SendToBack()
         ' PictureBox6–8 go to x = 26, y = 185, 227, 269.

@@ -1997,7 +1997,7 @@ yu1han, yu2han, yu3han As Boolean
         hyouji(sn, Label6)
         Label5.Text = ""
         Wait(ti * 400 + 200)
-        sn = "左右が釣り合っているならば，質量を同じ割合で減らしも釣り合う。"
+        sn = "左右が釣り合っているならば，質量を同じ割合で減らしても釣り合う。"
         Label6.ForeColor = Color.Red
         hyouji(sn, Label6)
         sn = "等式の両辺を同じ数でわっても，等式は成り立つ。"

@@ -1,0 +1,7 @@
+''' <summary>
+''' Static lesson screen; the designer-generated constructor calls InitializeComponent to lay out
+''' every label.
+''' </summary>
+Public Class Form27
+
+End Class
