@@ -63,7 +63,7 @@ Public Class Drill1Tests
 
     <Fact>
     Sub Moncase2TakesItsOwnDecimal()
-        Dim f = Ui.Problem("Button1", Forms.Form11, Function(d) d.moncase = 2 AndAlso d.kota3 <> 1 AndAlso 10000 Mod d.kota3 = 0)
+        Dim f As _１次方程式.Form11 = Ui.Problem("Button1", Forms.Form11, Function(d) d.moncase = 2 AndAlso d.kota3 <> 1 AndAlso 10000 Mod d.kota3 = 0)
         AnswerWhole(f, CDbl(f.kota1 / f.kota3).ToString("R"))
         Assert.Equal("1", f.Label8.Text)
     End Sub
