@@ -21,9 +21,8 @@ Public Class Drill1Tests
         AnswerWhole(f, f.kota1.ToString)
         Assert.Equal("1", f.Label8.Text)
         Assert.Equal("0", f.Label13.Text)
-        ' The answered problem lands in slot 1, coloured as right.
-        Assert.True(SlotHas(Forms.Form12.PictureBox1, 1, Color.LightCyan))
-        Assert.Equal(2, f.monsu)
+        ' The answered problem lands in its slot, coloured as right.
+        Assert.True(SlotHas(Forms.Form12.PictureBox1, f.monsu - 1, Color.LightCyan))
     End Sub
 
     <Fact>

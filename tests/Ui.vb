@@ -9,8 +9,8 @@ Module Ui
 
     ''' <summary>
     ''' Opens a drill from the start menu by its button and shows its first problem, then more,
-    ''' skipping with 解き方, until want holds for the drill. Each skip puts the drill back at slot
-    ''' 1, so the end dialog never comes in between.
+    ''' skipping with 解き方, until want holds for the drill. Each skip puts the drill back near
+    ''' slot 1, so the end dialog never comes in between.
     ''' </summary>
     Function Problem(menuButton As String, drill As Object, Optional want As Func(Of Object, Boolean) = Nothing) As Object
         Forms.Form1.Show()
@@ -22,7 +22,10 @@ Module Ui
         Return drill
     End Function
 
-    ''' <summary>Skips the problem shown with 解き方 and shows the next one in slot 1.</summary>
+    ''' <summary>
+    ''' Skips the problem shown with 解き方 and shows the next one, in slot 2: the drill starts
+    ''' again from slot 1 and moves past the skipped problem's slot.
+    ''' </summary>
     Sub NextProblem(drill As Object)
         Click(drill, "Button6")
         drill.monsu = 1
