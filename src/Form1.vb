@@ -7,6 +7,12 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        ' Form85 is the drill's caption, in the desktop's top-left corner.
+        Form71.Show()
+        Form85.Show()
+    End Sub
+
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Form61.Show()
     End Sub

@@ -479,7 +479,7 @@ Public Class Form71
                     sdis3 = f2.Length * 30
                     ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
-                    ggb.DrawString(b2, fnt, Brushes.Black, sdis4 + sdis3 + 85, 23)
+                    ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 85, 23)
                 Else
                     If fa1 = 0 Then
                     Else
@@ -745,11 +745,11 @@ Public Class Form71
                         ggg.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
+                        If CheckBox1.Checked Then
+                            Form73.Show()
+                            Form73.Focus()
+                        End If
                     End If
-                End If
-                If CheckBox1.Checked Then
-                    Form73.Show()
-                    Form73.Focus()
                 End If
             End If
         End If
