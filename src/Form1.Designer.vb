@@ -23,6 +23,7 @@ Partial Class Form1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button8 = New System.Windows.Forms.Button()
         Me.Button7 = New System.Windows.Forms.Button()
         Me.Button6 = New System.Windows.Forms.Button()
         Me.Button10 = New System.Windows.Forms.Button()
@@ -37,6 +38,16 @@ Partial Class Form1
         Me.Button1.TabIndex = 1
         Me.Button1.Text = "1次方程式1(基礎)"
         Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Button8
+        '
+        Me.Button8.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button8.Location = New System.Drawing.Point(12, 264)
+        Me.Button8.Name = "Button8"
+        Me.Button8.Size = New System.Drawing.Size(260, 32)
+        Me.Button8.TabIndex = 8
+        Me.Button8.Text = "かっこと分数の1次方程式"
+        Me.Button8.UseVisualStyleBackColor = True
         '
         'Button7
         '
@@ -74,6 +85,7 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(284, 380)
         Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button8)
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Button6)
         Me.Controls.Add(Me.Button10)
@@ -83,6 +95,7 @@ Partial Class Form1
 
     End Sub
     Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
     Friend WithEvents Button7 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button

@@ -7,6 +7,10 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
+        Form81.Show()
+    End Sub
+
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         ' Form85 is the drill's caption, in the desktop's top-left corner.
         Form71.Show()

@@ -256,9 +256,10 @@ Public Class Form81
             Else
               fa2 = rnd.Next(1, 10) * -1
             End If
-            ' Equal x coefficients would make fa1 − fa2 zero.
+            ' Equal x coefficients would make fa1 − fa2 zero. −1 moves to 1, as fa1 = 0 would make
+            ' waru zero.
             If fa1 = fa2 Then
-              fa1 += 1
+              fa1 += If(fa1 = -1, 2, 1)
             End If
             If rnd.Next(0, 4) < 2 Then
               ba1 = rnd.Next(1, 10)
@@ -898,12 +899,13 @@ Public Class Form81
             Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
           Else
             g.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+            kaitogomati()
             Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
+            If CheckBox1.Checked Then
+              Form83.Show()
+              Form83.Focus()
+            End If
           End If
-        End If
-        If CheckBox1.Checked Then
-          Form83.Show()
-          Form83.Focus()
         End If
       End If
     End If
