@@ -576,6 +576,7 @@ Public Class Form21
                         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                     Else
                         ggb.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        Call kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                     End If
                 End If
