@@ -7,6 +7,10 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Form31.Show()
+    End Sub
+
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Form21.Show()
     End Sub
