@@ -23,6 +23,7 @@ Partial Class Form1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button5 = New System.Windows.Forms.Button()
         Me.Button10 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -35,6 +36,16 @@ Partial Class Form1
         Me.Button1.TabIndex = 1
         Me.Button1.Text = "1次方程式1(基礎)"
         Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Button5
+        '
+        Me.Button5.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button5.Location = New System.Drawing.Point(12, 156)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(260, 32)
+        Me.Button5.TabIndex = 5
+        Me.Button5.Text = "分数の1次方程式"
+        Me.Button5.UseVisualStyleBackColor = True
         '
         'Button10
         '
@@ -52,6 +63,7 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(284, 380)
         Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.Button10)
         Me.Name = "Form1"
         Me.Text = "1次方程式"
@@ -59,5 +71,6 @@ Partial Class Form1
 
     End Sub
     Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button
 End Class

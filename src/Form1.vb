@@ -7,6 +7,10 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        Form51.Show()
+    End Sub
+
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         Form95.Show()
     End Sub

@@ -883,12 +883,12 @@ Public Class Form51
 
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
 
-                    End If
-                End If
+                        If CheckBox1.Checked = True Then
+                            Form53.Show()
+                            Form53.Focus()
+                        End If
 
-                If CheckBox1.Checked = True Then
-                    Form53.Show()
-                    Form53.Focus()
+                    End If
                 End If
 
             End If
