@@ -7,6 +7,10 @@ Public Class Form1
         Form11.Show()
     End Sub
 
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
+        Form91.Show()
+    End Sub
+
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         Form95.Show()
     End Sub

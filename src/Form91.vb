@@ -185,6 +185,8 @@ Public Class Form91
         ' shapes below is picked.
         moncase = rnd.Next(0, 4)
 
+        ' Only moncases 1 to 3 accept a decimal answer; they set kota4 = 100 again below.
+        kota4 = 0
         Select Case moncase
             ' Shape x : ba1 = da1 : fa1, with x = da1 * ba1u. Example: fa1 = 2, da1 = 3, ba1u = 4
             ' gives x : 8 = 3 : 2 and x = 12.
