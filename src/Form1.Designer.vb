@@ -23,14 +23,14 @@ Partial Class Form1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button9 = New System.Windows.Forms.Button()
-        Me.Button5 = New System.Windows.Forms.Button()
-        Me.Button4 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button8 = New System.Windows.Forms.Button()
-        Me.Button7 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.Button5 = New System.Windows.Forms.Button()
         Me.Button6 = New System.Windows.Forms.Button()
+        Me.Button7 = New System.Windows.Forms.Button()
+        Me.Button8 = New System.Windows.Forms.Button()
+        Me.Button9 = New System.Windows.Forms.Button()
         Me.Button10 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -44,35 +44,15 @@ Partial Class Form1
         Me.Button1.Text = "1次方程式1(基礎)"
         Me.Button1.UseVisualStyleBackColor = True
         '
-        'Button9
+        'Button2
         '
-        Me.Button9.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button9.Location = New System.Drawing.Point(12, 300)
-        Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(260, 32)
-        Me.Button9.TabIndex = 9
-        Me.Button9.Text = "比例式"
-        Me.Button9.UseVisualStyleBackColor = True
-        '
-        'Button5
-        '
-        Me.Button5.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button5.Location = New System.Drawing.Point(12, 156)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(260, 32)
-        Me.Button5.TabIndex = 5
-        Me.Button5.Text = "分数の1次方程式"
-        Me.Button5.UseVisualStyleBackColor = True
-        '
-        'Button4
-        '
-        Me.Button4.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button4.Location = New System.Drawing.Point(12, 120)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(260, 32)
-        Me.Button4.TabIndex = 4
-        Me.Button4.Text = "1次方程式4"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.Button2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button2.Location = New System.Drawing.Point(12, 48)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(260, 32)
+        Me.Button2.TabIndex = 2
+        Me.Button2.Text = "1次方程式2"
+        Me.Button2.UseVisualStyleBackColor = True
         '
         'Button3
         '
@@ -84,25 +64,35 @@ Partial Class Form1
         Me.Button3.Text = "1次方程式3"
         Me.Button3.UseVisualStyleBackColor = True
         '
-        'Button2
+        'Button4
         '
-        Me.Button2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button2.Location = New System.Drawing.Point(12, 48)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(260, 32)
-        Me.Button2.TabIndex = 2
-        Me.Button2.Text = "1次方程式2"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.Button4.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button4.Location = New System.Drawing.Point(12, 120)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(260, 32)
+        Me.Button4.TabIndex = 4
+        Me.Button4.Text = "1次方程式4"
+        Me.Button4.UseVisualStyleBackColor = True
         '
-        'Button8
+        'Button5
         '
-        Me.Button8.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button8.Location = New System.Drawing.Point(12, 264)
-        Me.Button8.Name = "Button8"
-        Me.Button8.Size = New System.Drawing.Size(260, 32)
-        Me.Button8.TabIndex = 8
-        Me.Button8.Text = "かっこと分数の1次方程式"
-        Me.Button8.UseVisualStyleBackColor = True
+        Me.Button5.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button5.Location = New System.Drawing.Point(12, 156)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(260, 32)
+        Me.Button5.TabIndex = 5
+        Me.Button5.Text = "分数の1次方程式"
+        Me.Button5.UseVisualStyleBackColor = True
+        '
+        'Button6
+        '
+        Me.Button6.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button6.Location = New System.Drawing.Point(12, 192)
+        Me.Button6.Name = "Button6"
+        Me.Button6.Size = New System.Drawing.Size(260, 32)
+        Me.Button6.TabIndex = 6
+        Me.Button6.Text = "係数が小数の1次方程式"
+        Me.Button6.UseVisualStyleBackColor = True
         '
         'Button7
         '
@@ -114,15 +104,25 @@ Partial Class Form1
         Me.Button7.Text = "かっこがある1次方程式"
         Me.Button7.UseVisualStyleBackColor = True
         '
-        'Button6
+        'Button8
         '
-        Me.Button6.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button6.Location = New System.Drawing.Point(12, 192)
-        Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(260, 32)
-        Me.Button6.TabIndex = 6
-        Me.Button6.Text = "係数が小数の1次方程式"
-        Me.Button6.UseVisualStyleBackColor = True
+        Me.Button8.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button8.Location = New System.Drawing.Point(12, 264)
+        Me.Button8.Name = "Button8"
+        Me.Button8.Size = New System.Drawing.Size(260, 32)
+        Me.Button8.TabIndex = 8
+        Me.Button8.Text = "かっこと分数の1次方程式"
+        Me.Button8.UseVisualStyleBackColor = True
+        '
+        'Button9
+        '
+        Me.Button9.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button9.Location = New System.Drawing.Point(12, 300)
+        Me.Button9.Name = "Button9"
+        Me.Button9.Size = New System.Drawing.Size(260, 32)
+        Me.Button9.TabIndex = 9
+        Me.Button9.Text = "比例式"
+        Me.Button9.UseVisualStyleBackColor = True
         '
         'Button10
         '
@@ -140,14 +140,14 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(284, 380)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Button9)
-        Me.Controls.Add(Me.Button5)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button8)
-        Me.Controls.Add(Me.Button7)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.Button6)
+        Me.Controls.Add(Me.Button7)
+        Me.Controls.Add(Me.Button8)
+        Me.Controls.Add(Me.Button9)
         Me.Controls.Add(Me.Button10)
         Me.Name = "Form1"
         Me.Text = "1次方程式"
@@ -155,13 +155,13 @@ Partial Class Form1
 
     End Sub
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button9 As System.Windows.Forms.Button
-    Friend WithEvents Button5 As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button8 As System.Windows.Forms.Button
-    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
     Friend WithEvents Button10 As System.Windows.Forms.Button
 End Class
