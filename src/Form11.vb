@@ -648,6 +648,7 @@ Public Class Form11
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' TextBox7 is the numerator and TextBox6 the denominator. The fraction must match
@@ -673,6 +674,7 @@ Public Class Form11
             If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' The text is converted to a number for the compare, so "3.0" matches an answer of 3.

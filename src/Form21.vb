@@ -525,6 +525,7 @@ Public Class Form21
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
         End If
@@ -534,6 +535,7 @@ Public Class Form21
             If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
         End If

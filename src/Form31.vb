@@ -484,6 +484,7 @@ mondai123454321:
 
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' TextBox7 is the numerator and TextBox6 the denominator. kotafugoa applies the chosen
@@ -507,11 +508,12 @@ mondai123454321:
         End If
 
         If uekai = 3 Then
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
 
                 Button1.Hide()
                 Button2.Show()
 
+                han = True
                 Exit Sub
             End If
 

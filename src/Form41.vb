@@ -474,6 +474,7 @@ Public Class Form41
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' Fraction mode: TextBox7 is the numerator and TextBox6 the denominator, both digits
@@ -497,9 +498,10 @@ Public Class Form41
         End If
 
         If uekai = 3 Then
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
 

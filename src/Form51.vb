@@ -798,6 +798,7 @@ Public Class Form51
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
 
@@ -833,9 +834,10 @@ Public Class Form51
 
         If uekai = 3 Then
 
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
 

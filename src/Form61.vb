@@ -704,6 +704,7 @@ Public Class Form61
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' Only the fully reduced fraction with the correct sign counts; 2/4 for 1/2 is marked
@@ -729,9 +730,10 @@ Public Class Form61
         ' Whole/decimal entry. The text is converted to a number for these comparisons, so it must
         ' parse as one.
         If uekai = 3 Then
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' Whole answers compare numerically, so "3.0" also matches 3.

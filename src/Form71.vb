@@ -689,6 +689,7 @@ Public Class Form71
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' A fraction counts only in lowest terms with a positive denominator, because kota1
@@ -713,9 +714,10 @@ Public Class Form71
         End If
 
         If uekai = 3 Then
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' With Option Strict off, comparing Text with an Integer converts the text to Double,
@@ -1050,6 +1052,7 @@ Public Class Form71
         Form26.Close()
         Form28.Close()
         Form27.Close()
+        Form85.Close()
     End Sub
 
     Private Sub PictureBox3_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox3.MouseDoubleClick

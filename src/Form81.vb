@@ -847,6 +847,7 @@ Public Class Form81
       If TextBox6.Text = "" Or TextBox7.Text = "" Then
         Button1.Hide()
         Button2.Show()
+        han = True
         Exit Sub
       End If
       ' The fraction must be in lowest terms, signed through kotafugoa, because kota1 and kota3
@@ -872,9 +873,10 @@ Public Class Form81
     End If
 
     If uekai = 3 Then
-      If TextBox5.Text = "" Then
+      If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
         Button1.Hide()
         Button2.Show()
+        han = True
         Exit Sub
       End If
       ' Accepts the integer when the denominator is 1, "0" when the answer is 0, or the decimal

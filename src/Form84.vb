@@ -72,6 +72,7 @@ Public Class Form84
             'フォームを閉じる(終了する)
             Form81.Close()
         End If
+        Me.Close()
 
     End Sub
 

@@ -601,6 +601,7 @@ Public Class Form91
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' The fraction must match the reduced answer exactly. 30/4 is wrong where 15/2 is
@@ -622,9 +623,10 @@ Public Class Form91
         End If
 
         If uekai = 3 Then
-            If TextBox5.Text = "" Then
+            If TextBox5.Text = "" OrElse Not IsNumeric(TextBox5.Text) Then
                 Button1.Hide()
                 Button2.Show()
+                han = True
                 Exit Sub
             End If
             ' The text is converted to a number before comparing, so "12" and "12.0" both match

@@ -35,6 +35,17 @@ Public Class Drill3Tests
     End Sub
 
     <Fact>
+    Sub LoneMinusIsNotMarkedAndEnterThenMarksTheTypedAnswer()
+        Dim f = Problem()
+        Ctl(f, "TextBox5").Text = "-"
+        PressEnter(f, "TextBox5")
+        Assert.Equal("0", f.Label13.Text)
+        Ctl(f, "TextBox5").Text = f.kota1.ToString
+        PressEnter(f, "TextBox5")
+        Assert.Equal("1", f.Label8.Text)
+    End Sub
+
+    <Fact>
     Sub SolutionWindowDrawsItsRows()
         Dim f = Problem()
         f.Button6.PerformClick()

@@ -34,6 +34,18 @@ Public Class Drill6Tests
     End Sub
 
     <Fact>
+    Sub EnterMarksTheFractionTypedAfterAnEmptyEnter()
+        Dim f = Problem(Function(d) d.kota3 <> 1)
+        Click(f, "Button5")
+        PressEnter(f, "TextBox7")
+        If f.kota1 < 0 Then Click(f, "Button4")
+        Ctl(f, "TextBox7").Text = Math.Abs(f.kota1).ToString
+        Ctl(f, "TextBox6").Text = f.kota3.ToString
+        PressEnter(f, "TextBox6")
+        Assert.Equal("1", f.Label8.Text)
+    End Sub
+
+    <Fact>
     Sub SolutionWindowDrawsItsRowsAndOpensSteps()
         Dim f = Problem(Nothing)
         Click(f, "Button6")

@@ -78,12 +78,16 @@ Public Class Drill7Tests
     End Sub
 
     <Fact>
-    Sub EndDialogYesRestartsAtSlot1()
+    Sub EndDialogYesRestartsAtSlot1AndNoClosesTheCaption()
         Dim f = Problem(Nothing)
         Click(f, "Button6")
         f.monsu = 31
         Answer(Sub() Click(f, "Button1"), "はい", "Yes")
         Assert.Equal(1, f.monsu)
         Assert.True(SlotHas(Forms.Form72.PictureBox1, 1, Color.Pink))
+        Dim caption = Forms.Form85
+        f.monsu = 31
+        Answer(Sub() Click(f, "Button1"), "いいえ", "No")
+        Assert.True(f.IsDisposed And caption.IsDisposed)
     End Sub
 End Class

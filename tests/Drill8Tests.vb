@@ -60,15 +60,17 @@ Public Class Drill8Tests
     End Sub
 
     <Fact>
-    Sub EndPictureFadesInAndYesRestarts()
+    Sub EndPictureFadesInAndYesRestartsAndClosesIt()
         Dim f = Problem(Nothing)
         AnswerWhole(f, "0.5")
         f.monsu = 31
         Click(f, "Button1")
         Dim e = Forms.Form84
         Assert.True(e.Visible)
+        Dim faded As Boolean
+        AddHandler e.FormClosing, Sub() faded = e.PictureBox1.Image IsNot Nothing
         Answer(Sub() e.Button1.PerformClick(), "はい", "Yes")
-        Assert.NotNull(e.PictureBox1.Image)
+        Assert.True(faded And e.IsDisposed)
         Assert.Equal(1, f.monsu)
         Assert.False(SlotHas(Forms.Form82.PictureBox1, 1, Color.Yellow))
     End Sub

@@ -55,6 +55,11 @@ Module Ui
         Return CType(drill, Form).Controls.Find(name, True)(0)
     End Function
 
+    ''' <summary>Presses Enter in one of a drill's answer boxes.</summary>
+    Sub PressEnter(drill As Object, box As String)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ctl(drill, box), {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
     Sub Click(drill As Object, button As String)
         CType(Ctl(drill, button), Button).PerformClick()
     End Sub
