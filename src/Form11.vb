@@ -52,10 +52,11 @@ Public Class Form11
     Dim gamen As Boolean
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click '解説
-        ' Button2 is hidden so the problem can no longer be checked from the button after its
-        ' solution is shown.
+        ' Button2 is hidden and han cleared, so the problem can no longer be checked, from the
+        ' button or by Enter, after its solution is shown.
         Button1.Show()
         Button2.Hide()
+        han = False
         Call tokikata()
         ' Before the first problem there is no image, so the solution view is not opened and
         ' kaisetu stays False.
@@ -120,13 +121,17 @@ Public Class Form11
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         Call kurikaito()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Thirty slots fill the 3 by 10 record sheet. Past that, only Form14 is shown and no new
         ' problem is made.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form14.Show()
             Form14.BringToFront()
         Else
@@ -472,6 +477,13 @@ Public Class Form11
                     kota4 = 100
             End Select
             PictureBox1.Image = me2
+            mgbase.Dispose()
+            gbase.Dispose()
+            fntm.Dispose()
+            fnmojim.Dispose()
+            me1.Dispose()
+            m2.Dispose()
+            pen1.Dispose()
             TextBox1.Text = kota1
             TextBox2.Text = kota3
             TextBox4.Text = fa1u
@@ -601,9 +613,12 @@ Public Class Form11
         Else
             Dim me2 As New Bitmap(Form12.PictureBox1.Image) 'イメージの取り込み
             gm.DrawImage(me2, 0, 0, Form12.PictureBox1.Width, Form12.PictureBox1.Height)
+            me2.Dispose()
         End If
 
         gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form12.PictureBox1.Image = canvasall
 
     End Sub
@@ -624,9 +639,12 @@ Public Class Form11
         Else
             Dim me2 As New Bitmap(Form12.PictureBox1.Image) 'イメージの取り込み
             gm.DrawImage(me2, 0, 0, Form12.PictureBox1.Width, Form12.PictureBox1.Height)
+            me2.Dispose()
         End If
 
         gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form12.PictureBox1.Image = canvasall
         monsu = monsu + 1
 
@@ -752,6 +770,10 @@ Public Class Form11
             End If
         End If
 
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
         PictureBox1.Image = me3
         PictureBox1.BringToFront()
         kaitohan = True
@@ -787,8 +809,8 @@ Public Class Form11
 
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' han is set for each new problem and cleared by the first Enter. A second Enter only
-            ' moves focus to Button1, so the problem is not scored twice from the keyboard.
+            ' han is set for each new problem and cleared by the first Enter, Button2 or Button6. A
+            ' later Enter only moves focus to Button1, so the problem is not scored twice.
             If han = False Then
                 Button1.Focus()
                 Exit Sub
@@ -1010,6 +1032,8 @@ vbLf & "　分数の符号の切替えは，「+-」でもできます。", "入
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If han = False Then Exit Sub
+            han = False
             Call kurikaito()
         End If
 

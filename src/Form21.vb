@@ -80,6 +80,7 @@ Public Class Form21
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         Call tokikata()
         ' Before any problem, PictureBox1 has no image, so the solution window is not opened and
         ' kaisetu stays False.
@@ -147,13 +148,17 @@ Public Class Form21
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         Call kurikaito()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The record holds three columns of ten problems, so after the 30th the drill stops and
         ' Form24 is shown.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Call Form24.Show()
             Call Form24.BringToFront()
             Exit Sub
@@ -319,6 +324,7 @@ Public Class Form21
             ggb.DrawString(d1, fnt, Brushes.Black, (sdis4 + sdis3) + 90, 23)
         Else
             If fa1 = 0 Then
+                sdis1 = 0
             Else
                 sdis1 = f1.Length * 30
                 ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
@@ -338,6 +344,13 @@ Public Class Form21
         kota3 = 1
 
         PictureBox1.Image = canvas2
+        bm.Dispose()
+        g.Dispose()
+        fnt.Dispose()
+        fnmoji2.Dispose()
+        canvas.Dispose()
+        ggc.Dispose()
+        buntpen.Dispose()
         TextBox1.Text = kota1
         TextBox2.Text = kota3
         TextBox4.Text = da1 / fa1
@@ -474,8 +487,11 @@ Public Class Form21
         Else
             Dim canvasone As Bitmap = New Bitmap(Form22.PictureBox1.Image)
             g.DrawImage(canvasone, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            canvasone.Dispose()
         End If
         g.DrawImage(canvasmon, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        canvasmon.Dispose()
         Form22.PictureBox1.Image = canvasall
     End Sub
     ''' <summary>
@@ -498,8 +514,11 @@ Public Class Form21
         Else
             Dim canvasone As Bitmap = New Bitmap(Form22.PictureBox1.Image)
             g.DrawImage(canvasone, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            canvasone.Dispose()
         End If
         g.DrawImage(canvasmon, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        canvasmon.Dispose()
         Form22.PictureBox1.Image = canvasall
 
         monsu = monsu + 1
@@ -580,11 +599,11 @@ Public Class Form21
                         ggb.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         Call kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
+                        If CheckBox1.Checked = True Then
+                            Call Form23.Show()
+                            Call Form23.Focus()
+                        End If
                     End If
-                End If
-                If CheckBox1.Checked = True Then
-                    Call Form23.Show()
-                    Call Form23.Focus()
                 End If
             End If
         End If
@@ -647,6 +666,10 @@ Public Class Form21
                 ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
             End If
         End If
+        ggb.Dispose()
+        kotapen.Dispose()
+        fnt.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = canvas
         PictureBox1.BringToFront()
         ' This must be set before reportmondai runs, so the next Button1 click does not advance
@@ -912,6 +935,8 @@ Public Class Form21
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If han = False Then Exit Sub
+            han = False
             Call kurikaito()
         End If
     End Sub

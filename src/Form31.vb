@@ -31,6 +31,7 @@ Public Class Form31
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         tokikata()
         ' The explanation opens only once a problem image exists. kaisetu lets the next problem
         ' account for an unanswered record slot.
@@ -97,13 +98,17 @@ Public Class Form31
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
+        han = False
         kurikaito()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The record sheet has 30 slots, 3 columns of 10, so no problem is generated past the
         ' 30th.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form34.Show()
             Form34.BringToFront()
             Exit Sub
@@ -274,6 +279,7 @@ Public Class Form31
 
 
         If fa1 = 0 Then
+            sdis1 = 0
             GoTo mondai1
         End If
         sdis1 = f1.Length * 30
@@ -294,6 +300,13 @@ mondai123454321:
         gpi.DrawImage(bunvas, 0, 5, 400, 250)
         kota3 = 1
         PictureBox1.Image = pib
+        canvas.Dispose()
+        g.Dispose()
+        fnt.Dispose()
+        fnmojib.Dispose()
+        pi.Dispose()
+        gpi.Dispose()
+        p.Dispose()
         ' The hidden boxes hold the root, a denominator of 1, and da1/fa1, all written as text.
         TextBox1.Text = kota1
         TextBox2.Text = kota3
@@ -429,10 +442,13 @@ mondai123454321:
             Dim zen As New Bitmap(Form32.PictureBox1.Image)
 
             gt.DrawImage(zen, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            zen.Dispose()
         End If
         ' Cells are 240 px apart horizontally and 60 px vertically, while each image is 200x55,
         ' which leaves a gap between cells.
         gt.DrawImage(gh, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gt.Dispose()
+        gh.Dispose()
 
         Form32.PictureBox1.Image = canvasall
 
@@ -457,9 +473,12 @@ mondai123454321:
         If Form32.PictureBox1.Image IsNot Nothing Then
             Dim zen As New Bitmap(Form32.PictureBox1.Image)
             gt.DrawImage(zen, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            zen.Dispose()
 
         End If
         gt.DrawImage(gh, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gt.Dispose()
+        gh.Dispose()
         Form32.PictureBox1.Image = canvasall
 
         monsu = monsu + 1
@@ -538,12 +557,11 @@ mondai123454321:
                     gpic.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                     kaitogomati()
                     Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
-                End If
+                    If CheckBox1.Checked = True Then
+                        Form33.Show()
+                        Form33.Focus()
 
-                If CheckBox1.Checked = True Then
-                    Form33.Show()
-                    Form33.Focus()
-
+                    End If
                 End If
 
             End If
@@ -603,6 +621,10 @@ mondai123454321:
                 gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 420 + 122, 50)
             End If
         End If
+        gpic.Dispose()
+        p.Dispose()
+        fnt1.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = pic
         PictureBox1.BringToFront()
         ' Marks the problem as answered so Button1_Click does not advance monsu a second time.
@@ -912,6 +934,8 @@ mondai123454321:
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
 
+            If han = False Then Exit Sub
+            han = False
             kurikaito()
 
         End If

@@ -75,6 +75,7 @@ Public Class Form41
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         ' Hides marking so the problem cannot be answered after the solution is opened; kaisetu
         ' records that the solution was seen.
         tokikata()
@@ -139,12 +140,16 @@ Public Class Form41
         End If
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         kurikaito()
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' 30 slots fill three columns of the log; beyond that, no new problem is made and Form44
         ' is shown instead.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form44.Show()
             Form44.BringToFront()
         Else
@@ -298,6 +303,7 @@ Public Class Form41
                 ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
             Else
                 If fa1 = 0 Then
+                    sdis1 = 0
                 Else
                     sdis1 = f1.Length * 30
                     ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
@@ -313,6 +319,13 @@ Public Class Form41
             End If
             gc.DrawImage(bunvas, 0, 5, 400, 250)
             PictureBox1.Image = bc
+            bd.Dispose()
+            gd.Dispose()
+            fnt.Dispose()
+            fnmoji2.Dispose()
+            ba.Dispose()
+            gc.Dispose()
+            pen.Dispose()
             ' The hidden boxes hold the numerator, denominator and decimal value of the answer.
             TextBox1.Text = kota1
             TextBox2.Text = kota3
@@ -432,8 +445,11 @@ Public Class Form41
         Else
             Dim bitm As Bitmap = New Bitmap(Form42.PictureBox1.Image)
             bc.DrawImage(bitm, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            bitm.Dispose()
         End If
         bc.DrawImage(ba, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        bc.Dispose()
+        ba.Dispose()
         Form42.PictureBox1.Image = canvasall
     End Sub
     Sub reportmondai()
@@ -452,9 +468,12 @@ Public Class Form41
         Else
             Dim bitm As Bitmap = New Bitmap(Form42.PictureBox1.Image)
             bc.DrawImage(bitm, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            bitm.Dispose()
         End If
         ' Redraws the same slot with the marked image, then moves monsu on to the next slot.
         bc.DrawImage(ba, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        bc.Dispose()
+        ba.Dispose()
         Form42.PictureBox1.Image = canvasall
         monsu += 1
     End Sub
@@ -587,6 +606,10 @@ Public Class Form41
                 bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 542, 50)
             End If
         End If
+        bc.Dispose()
+        pen.Dispose()
+        fntm.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = ba
         PictureBox1.BringToFront()
         ' Records that this problem was marked, so the next problem does not advance monsu a
@@ -628,8 +651,8 @@ Public Class Form41
 
     End Sub
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
-        ' han is set by each new problem. The first Enter marks the answer and clears it; a later
-        ' Enter only moves focus to the next-problem button.
+        ' han is set by each new problem. The first Enter marks the answer and clears it, as
+        ' Button2 and Button6 do; a later Enter only moves focus to the next-problem button.
         If e.KeyCode = Keys.Enter Then
             If han = False Then
                 Button1.Focus()
@@ -844,6 +867,8 @@ Public Class Form41
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If han = False Then Exit Sub
+            han = False
             kurikaito()
         End If
     End Sub

@@ -89,6 +89,7 @@ Public Class Form51
         Button1.Show()
 
         Button2.Hide()
+        han = False
 
         tokikata()
 
@@ -171,12 +172,16 @@ Public Class Form51
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         kurikaito()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The record sheet holds 30 cells, 3 columns of 10. After that no new problem is given.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form54.Show()
             Form54.BringToFront()
             Exit Sub
@@ -503,6 +508,12 @@ Public Class Form51
 
 
         PictureBox1.Image = b
+        mga.Dispose()
+        fnt.Dispose()
+        fnmoji.Dispose()
+        d.Dispose()
+        gg.Dispose()
+        pen.Dispose()
 
 
         TextBox1.Text = kota1
@@ -578,7 +589,7 @@ Public Class Form51
         Else
 
             If fa1 = 0 Then
-
+                sdis1 = 0
             Else
                 sdis1 = f1.Length * 30
 
@@ -731,10 +742,13 @@ Public Class Form51
             Dim r As New Rectangle(0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
 
             g.DrawImage(mga, r)
+            mga.Dispose()
         End If
 
 
         g.DrawImage(mgae, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        mgae.Dispose()
 
         Form52.PictureBox1.Image = canvasall
 
@@ -763,10 +777,13 @@ Public Class Form51
             Dim r As New Rectangle(0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
 
             g.DrawImage(mga, r)
+            mga.Dispose()
         End If
 
 
         g.DrawImage(mgae, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        mgae.Dispose()
 
         Form52.PictureBox1.Image = canvasall
 
@@ -984,6 +1001,10 @@ Public Class Form51
             End If
         End If
 
+        g.Dispose()
+        pen.Dispose()
+        fnt.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = mgae
         PictureBox1.BringToFront()
         ' kaitohan marks the problem as answered, so Button1_Click does not advance monsu a second
@@ -1344,6 +1365,8 @@ Public Class Form51
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
 
+            If han = False Then Exit Sub
+            han = False
             kurikaito()
         End If
     End Sub

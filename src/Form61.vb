@@ -64,6 +64,7 @@ Public Class Form61
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         tokikata()
         If PictureBox1.Image Is Nothing Then Exit Sub
         Form63.Show()
@@ -127,12 +128,16 @@ Public Class Form61
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         kurikaito()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' After 30 problems no more are generated; the record grid has three columns of ten slots.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form64.Show()
             Form64.BringToFront()
         Else
@@ -497,6 +502,12 @@ Public Class Form61
             g.DrawImage(bunvas, 0, 5, 400, 250)
 
             PictureBox1.Image = mgg
+            mgaa.Dispose()
+            fnt.Dispose()
+            fnmojib.Dispose()
+            mg.Dispose()
+            g.Dispose()
+            pand.Dispose()
 
             ' These boxes are hidden at load; they only hold the answer parts and the scale.
             TextBox1.Text = kota1
@@ -647,9 +658,12 @@ Public Class Form61
         Else
             Dim gg As Bitmap = New Bitmap(Form62.PictureBox1.Image)
             g.DrawImage(gg, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            gg.Dispose()
         End If
 
         g.DrawImage(mg, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        mg.Dispose()
 
         Form62.PictureBox1.Image = canvasall
     End Sub
@@ -678,9 +692,12 @@ Public Class Form61
         Else
             Dim gg As Bitmap = New Bitmap(Form62.PictureBox1.Image)
             g.DrawImage(gg, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            gg.Dispose()
         End If
 
         g.DrawImage(mg, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        g.Dispose()
+        mg.Dispose()
 
         Form62.PictureBox1.Image = canvasall
         monsu = monsu + 1
@@ -824,6 +841,10 @@ Public Class Form61
                 gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
             End If
         End If
+        gkt.Dispose()
+        pkt.Dispose()
+        fnt.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = mkt
         PictureBox1.BringToFront()
         ' kaitohan stops Button1 from advancing monsu a second time; reportmondai has already done
@@ -1087,6 +1108,8 @@ Public Class Form61
 
 
         If e.KeyCode = Keys.Enter Then
+            If han = False Then Exit Sub
+            han = False
             kurikaito()
         End If
     End Sub

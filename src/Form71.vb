@@ -97,6 +97,7 @@ Public Class Form71
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         tokikata()
         If PictureBox1.Image Is Nothing Then
             Exit Sub
@@ -157,12 +158,16 @@ Public Class Form71
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        han = False
         kurikaito()
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The record has 30 cells (3 columns of 10), so after 30 problems no new one is made and
         ' Form74 is shown.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form74.Show()
             Form74.BringToFront()
             Exit Sub
@@ -457,6 +462,7 @@ Public Class Form71
                     ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
                 Else
                     If fa1 = 0 Then
+                        sdis1 = 0
                     Else
                         sdis1 = f1.Length * 30
                         ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
@@ -513,6 +519,12 @@ Public Class Form71
         ' answer and its right or wrong colour from there.
         bbca.DrawImage(bunvas, 0, 5, 400, 250)
         PictureBox1.Image = test
+        mgaa.Dispose()
+        fnt.Dispose()
+        fnmojib.Dispose()
+        bbb.Dispose()
+        bbca.Dispose()
+        bunpen.Dispose()
         ' The hidden boxes hold the reduced numerator, the denominator, mt and the decimal value
         ' of x.
         TextBox1.Text = kota1
@@ -642,8 +654,11 @@ Public Class Form71
         If Form72.PictureBox1.Image Is Nothing = False Then
             Dim bbb2 As New Bitmap(Form72.PictureBox1.Image)
             ggg.DrawImage(bbb2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
+            bbb2.Dispose()
         End If
         ggg.DrawImage(bbb, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        ggg.Dispose()
+        bbb.Dispose()
         Form72.PictureBox1.Image = canvasall
     End Sub
     ''' <summary>
@@ -665,8 +680,11 @@ Public Class Form71
         If Form72.PictureBox1.Image Is Nothing = False Then
             Dim bbb2 As New Bitmap(Form72.PictureBox1.Image)
             ggg.DrawImage(bbb2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
+            bbb2.Dispose()
         End If
         ggg.DrawImage(bbb, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        ggg.Dispose()
+        bbb.Dispose()
         Form72.PictureBox1.Image = canvasall
         monsu = monsu + 1
     End Sub
@@ -806,6 +824,10 @@ Public Class Form71
             End If
         End If
 
+        ggg.Dispose()
+        bunpen.Dispose()
+        fnt.Dispose()
+        fnmoji.Dispose()
         PictureBox1.Image = bbb
         PictureBox1.BringToFront()
         kaitohan = True
@@ -848,8 +870,8 @@ Public Class Form71
     End Sub
 
     ''' <summary>
-    ''' han is set when a problem is shown and cleared by the first Enter. A second Enter moves
-    ''' focus to Button1 instead of marking the same problem again.
+    ''' han is set when a problem is shown and cleared by the first Enter, Button2 or Button6. A
+    ''' later Enter moves focus to Button1 instead of marking the same problem again.
     ''' </summary>
     Private Sub TextBox5_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBox5.KeyDown
         If e.KeyCode = Keys.Enter Then
@@ -1064,6 +1086,8 @@ Public Class Form71
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If han = False Then Exit Sub
+            han = False
             kurikaito()
         End If
     End Sub

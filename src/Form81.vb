@@ -108,6 +108,7 @@ Public Class Form81
   Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
     Button1.Show()
     Button2.Hide()
+    han = False
     tokikata()
     ' With no problem drawn there is nothing to explain, so Form83 is not opened and kaisetu stays
     ' False.
@@ -180,6 +181,7 @@ Public Class Form81
   End Sub
 
   Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+    han = False
     kurikaito()
   End Sub
 
@@ -187,7 +189,10 @@ Public Class Form81
 
     ' monsu numbers the record cells. The sheet holds 30 cells (three columns of ten), so past
     ' that Form84 is shown and no problem is made.
-    If monsu > 30 Then
+    If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+      ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+      ' restart the first problem goes in slot 1.
+      kaisetu = False
       Form84.Show()
       Form84.BringToFront()
     Else
@@ -653,6 +658,12 @@ Public Class Form81
       ' The 500-wide bunvas is drawn 400 wide, so the equation is narrowed to 80%.
       g.DrawImage(bunvas, 0, 5, 400, 250)
       PictureBox1.Image = mg
+      mgg.Dispose()
+      fnt.Dispose()
+      fnmoji.Dispose()
+      a.Dispose()
+      g.Dispose()
+      p.Dispose()
 
       ' The hidden boxes get the reduced numerator, the denominator and the decimal value.
       TextBox1.Text = kota1
@@ -795,8 +806,11 @@ Public Class Form81
     If Form82.PictureBox1.Image IsNot Nothing Then
       Dim mg As Bitmap = New Bitmap(Form82.PictureBox1.Image)
       g.DrawImage(mg, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
+      mg.Dispose()
     End If
     g.DrawImage(a, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+    g.Dispose()
+    a.Dispose()
     Form82.PictureBox1.Image = canvasall
   End Sub
 
@@ -819,8 +833,11 @@ Public Class Form81
     If Form82.PictureBox1.Image IsNot Nothing Then
       Dim mg As Bitmap = New Bitmap(Form82.PictureBox1.Image)
       g.DrawImage(mg, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
+      mg.Dispose()
     End If
     g.DrawImage(a, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+    g.Dispose()
+    a.Dispose()
     Form82.PictureBox1.Image = canvasall
 
     monsu += 1
@@ -967,6 +984,10 @@ Public Class Form81
       End If
     End If
 
+    g.Dispose()
+    p.Dispose()
+    fnt.Dispose()
+    fnmoji.Dispose()
     PictureBox1.Image = a
     PictureBox1.BringToFront()
 
@@ -1245,6 +1266,8 @@ Public Class Form81
 
   Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
     If e.KeyCode = Keys.Enter Then
+      If han = False Then Exit Sub
+      han = False
       kurikaito()
     End If
   End Sub

@@ -43,6 +43,7 @@ Public Class Form91
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Button1.Show()
         Button2.Hide()
+        han = False
         Call tokikata()
         ' Before any question has been drawn there is nothing to explain, so Form93 stays closed.
         If PictureBox1.Image Is Nothing Then
@@ -118,6 +119,7 @@ Public Class Form91
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
+        han = False
         Call kurikaito()
 
     End Sub
@@ -129,7 +131,10 @@ Public Class Form91
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         ' The record sheet has 30 slots (3 columns of 10), so no question is drawn after the 30th.
-        If monsu > 30 Then
+        If monsu > 30 Or (monsu = 30 And kaitohan = False And kaisetu = True) Then
+            ' A skipped 30th problem fills the last slot too. kaisetu is cleared so that after a
+            ' restart the first problem goes in slot 1.
+            kaisetu = False
             Form94.Show()
             Form94.BringToFront()
             Exit Sub
@@ -393,6 +398,13 @@ Public Class Form91
         End Select
 
         PictureBox1.Image = mondai
+        smondai.Dispose()
+        sg.Dispose()
+        fnt.Dispose()
+        fnbold.Dispose()
+        bg.Dispose()
+        g.Dispose()
+        penn.Dispose()
 
         TextBox1.Text = kota1
         TextBox2.Text = kota3
@@ -547,10 +559,13 @@ Public Class Form91
         If Form92.PictureBox1.Image IsNot Nothing Then
             Dim f3 As New Bitmap(Form92.PictureBox1.Image)
             f2.DrawImage(f3, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
+            f3.Dispose()
         End If
 
         ' Each slot is 240 by 60 px, and the thumbnail is 200 by 55 px.
         f2.DrawImage(f1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        f2.Dispose()
+        f1.Dispose()
         Form92.PictureBox1.Image = canvasall
 
     End Sub
@@ -575,10 +590,13 @@ Public Class Form91
         If Form92.PictureBox1.Image IsNot Nothing Then
             Dim f3 As New Bitmap(Form92.PictureBox1.Image)
             f2.DrawImage(f3, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
+            f3.Dispose()
         End If
 
 
         f2.DrawImage(f1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        f2.Dispose()
+        f1.Dispose()
         Form92.PictureBox1.Image = canvasall
         monsu = monsu + 1
 
@@ -720,6 +738,10 @@ Public Class Form91
             End If
         End If
 
+        b2.Dispose()
+        pen2.Dispose()
+        fnt.Dispose()
+        fnm.Dispose()
         PictureBox1.Image = b1
         PictureBox1.BringToFront()
         ' reportmondai advances monsu, so kurikaito must run only once per question. Button2 is
@@ -994,6 +1016,8 @@ Public Class Form91
 
     Private Sub Button1_KeyDown(sender As Object, e As KeyEventArgs) Handles Button1.KeyDown
         If e.KeyCode = Keys.Return Then
+            If han = False Then Exit Sub
+            han = False
             Call kurikaito()
         End If
 

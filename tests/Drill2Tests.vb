@@ -81,4 +81,13 @@ Public Class Drill2Tests
         Assert.True(SlotHas(Forms.Form22.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form22.PictureBox1, 1, Color.LightCyan))
     End Sub
+    <Fact>
+    Sub EnterAfterMarkingByButtonDoesNotMarkAgain()
+        Dim f = Problem()
+        AnswerWhole(f, "1")
+        Dim m = f.monsu
+        PressEnter(f, "TextBox5")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal(1, CInt(f.Label8.Text) + CInt(f.Label13.Text))
+    End Sub
 End Class

@@ -83,4 +83,14 @@ Public Class Drill3Tests
         Answer(Sub() f.Button1.PerformClick(), "いいえ", "No")
         Assert.True(f.IsDisposed)
     End Sub
+    <Fact>
+    Sub EnterOnNextProblemButtonDoesNotMarkAgain()
+        Dim f = Problem()
+        Ctl(f, "TextBox5").Text = f.kota1.ToString
+        PressEnter(f, "TextBox5")
+        Dim m = f.monsu
+        PressEnter(f, "Button1")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal("1", f.Label8.Text)
+    End Sub
 End Class

@@ -76,4 +76,19 @@ Public Class Drill5Tests
         Assert.True(SlotHas(Forms.Form52.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form52.PictureBox1, answered, Color.LightCyan))
     End Sub
+    <Fact>
+    Sub EnterMarksNeitherAgainFromNextProblemButtonNorAfterTheSolution()
+        Dim f = Problem()
+        Ctl(f, "TextBox5").Text = "1"
+        PressEnter(f, "TextBox5")
+        Dim m = f.monsu
+        PressEnter(f, "Button1")
+        Assert.Equal(m, f.monsu)
+        Click(f, "Button1")
+        Click(f, "Button6")
+        Ctl(f, "TextBox5").Text = "1"
+        PressEnter(f, "TextBox5")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal(1, CInt(f.Label8.Text) + CInt(f.Label13.Text))
+    End Sub
 End Class

@@ -71,4 +71,13 @@ Public Class Drill6Tests
         Answer(Sub() Click(f, "Button1"), "いいえ", "No")
         Assert.True(f.IsDisposed)
     End Sub
+    <Fact>
+    Sub EnterAfterMarkingByButtonDoesNotMarkAgain()
+        Dim f = Problem(Nothing)
+        AnswerWhole(f, "1")
+        Dim m = f.monsu
+        PressEnter(f, "TextBox5")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal(1, CInt(f.Label8.Text) + CInt(f.Label13.Text))
+    End Sub
 End Class

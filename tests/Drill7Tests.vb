@@ -90,4 +90,16 @@ Public Class Drill7Tests
         Answer(Sub() Click(f, "Button1"), "いいえ", "No")
         Assert.True(f.IsDisposed And caption.IsDisposed)
     End Sub
+    <Fact>
+    Sub EnterOnNextProblemButtonMarksNothing()
+        Forms.Form1.Show()
+        Forms.Form1.Button7.PerformClick()
+        PressEnter(Forms.Form71, "Button1")
+        Dim f = Problem(Nothing)
+        AnswerRight(f)
+        Dim m = f.monsu
+        PressEnter(f, "Button1")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal("1", f.Label8.Text)
+    End Sub
 End Class

@@ -74,4 +74,14 @@ Public Class Drill8Tests
         Assert.Equal(1, f.monsu)
         Assert.False(SlotHas(Forms.Form82.PictureBox1, 1, Color.Yellow))
     End Sub
+    <Fact>
+    Sub EnterOnNextProblemButtonDoesNotMarkAgain()
+        Dim f = Problem(Nothing)
+        Ctl(f, "TextBox5").Text = "1"
+        PressEnter(f, "TextBox5")
+        Dim m = f.monsu
+        PressEnter(f, "Button1")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal(1, CInt(f.Label8.Text) + CInt(f.Label13.Text))
+    End Sub
 End Class

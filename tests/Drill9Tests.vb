@@ -93,4 +93,19 @@ Public Class Drill9Tests
         Assert.True(SlotHas(Forms.Form92.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form92.PictureBox1, 1, Color.LightCyan))
     End Sub
+    <Fact>
+    Sub EnterMarksNoProblemTwiceNorOneWhoseSolutionWasShown()
+        Dim f = Problem(True)
+        AnswerWhole(f, f.kota1.ToString)
+        Dim m = f.monsu
+        PressEnter(f, "TextBox5")
+        PressEnter(f, "Button1")
+        Assert.Equal(m, f.monsu)
+        Click(f, "Button1")
+        Click(f, "Button6")
+        Ctl(f, "TextBox5").Text = f.kota1.ToString
+        PressEnter(f, "TextBox5")
+        Assert.Equal(m, f.monsu)
+        Assert.Equal("1", f.Label8.Text)
+    End Sub
 End Class
