@@ -23,6 +23,7 @@ Public Class Form13
 
         g13.InterpolationMode = InterpolationMode.HighQualityBicubic
         g13.DrawImage(imgf11, 0, 0, 400, 80)
+        imgf11.Dispose()
         PictureBox2.Image = img13
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

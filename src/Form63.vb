@@ -17,6 +17,7 @@ Public Class Form63
         Dim img12 As Bitmap = New Bitmap(Form61.PictureBox1.Image)
         g13.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         g13.DrawImage(img12, 0, 0, 400, 80)
+        img12.Dispose()
         PictureBox2.Image = img13
     End Sub
 

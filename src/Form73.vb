@@ -28,6 +28,7 @@ Public Class Form73
         Dim img111 As New Bitmap(Form71.PictureBox1.Image)      '作りたいグラフの準備
         g13.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         g13.DrawImage(img111, 0, 0, 400, 80)
+        img111.Dispose()
         PictureBox2.Image = img13
 
     End Sub

@@ -26,6 +26,7 @@ Public Class Form83
         g13.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The image is drawn 400 px wide into the 350 px img13, so only its left 350 px appear.
         g13.DrawImage(pctbmp, 0, 0, 400, 80)
+        pctbmp.Dispose()
         PictureBox2.Image = img13
     End Sub
 
@@ -122,6 +123,7 @@ Public Class Form83
                     ggb.DrawString(str2, fnt, Brushes.Black, n + i + 90, 23)
                 Else
                     If fa1 = 0 Then
+                        k = 0
                     Else
                         k = str1.Length * 30
                         ggb.DrawString(str1, fnt, Brushes.Black, n, 23)
@@ -148,6 +150,7 @@ Public Class Form83
                     ggb.DrawString(str7, fnt, Brushes.Black, n + i + 85, 23)
                 Else
                     If fa1 = 0 Then
+                        k = 0
                     Else
                         k = str1.Length * 30
                         ggb.DrawString(str1 + "(", fnt, Brushes.Black, n, 23)

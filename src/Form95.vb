@@ -22,12 +22,17 @@ Public Class Form95
         y = 14
         ' x anchors the first column, and the others sit at x+70, x+140 and x+210.
         x = 150
-        ' The text is converted implicitly to Integer. An empty box, or digits beyond the Integer
-        ' range, throws here.
-        N1 = TextBox1.Text
-        N2 = TextBox2.Text
-        N3 = TextBox3.Text
-        N4 = TextBox4.Text
+        ' The text is converted to Integer. An empty box, or text that is not a number in the
+        ' Integer range (the key filter does not stop pasting), leaves the last result shown.
+        If Not (Integer.TryParse(TextBox1.Text, N1) And Integer.TryParse(TextBox2.Text, N2) And
+            Integer.TryParse(TextBox3.Text, N3) And Integer.TryParse(TextBox4.Text, N4)) Then
+            g.Dispose()
+            bmp.Dispose()
+            font1.Dispose()
+            font2.Dispose()
+            pen1.Dispose()
+            Exit Sub
+        End If
         g.FillRectangle(Brushes.White, 0, 0, 400, 400)
         ax = 0
         ay = 0
@@ -49,9 +54,9 @@ Public Class Form95
         ' ax+30 fall outside it, so the loop can redraw the numbers in red.
         g.FillRectangle(Brushes.White, x - 60, ax, 340, 28 + ax)
         d0 = 1
-        ' Divisors 2 to 100 are tried in ascending order, so the last hit is the largest. If the
-        ' group's GCD is at most 100, that last hit is the GCD. A larger GCD is never found whole.
-        For i = 2 To 100
+        ' Divisors from 2 up to the largest current value are tried in ascending order, so the
+        ' last hit is the group's GCD. The bound is worked out once, before the loop starts.
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             ' A box holding 0 passes every Mod test, so it never limits the divisor.
             If N1 Mod i = 0 And N2 Mod i = 0 And N3 Mod i = 0 And N4 Mod i = 0 Then
                 d0 = i
@@ -92,7 +97,7 @@ Public Class Form95
         d5 = 1
         ' The triples run only after the four-way step. A factor common to all four is therefore
         ' already gone and is counted once. Here column 4 is left out and stays black.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d2 Mod i = 0 And d3 Mod i = 0 Then
                 d5 = i
                 ax = 35 * ay
@@ -103,7 +108,7 @@ Public Class Form95
                 g.DrawString(d4, font1, Brushes.Black, x + 210 - d4.ToString.Length * y, ax)
             End If
         Next
-        ' After this step d1, d2 and d3 share no divisor up to 100, but two of them may still
+        ' After this step d1, d2 and d3 share no divisor, but two of them may still
         ' share one. The pair stages handle that.
         d1 = d1 / d5
         d2 = d2 / d5
@@ -131,7 +136,7 @@ Public Class Form95
         '2つ目が終わり
         d6 = 1
         ' This triple leaves out column 3.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d2 Mod i = 0 And d4 Mod i = 0 Then
                 d6 = i
                 ax = 35 * ay
@@ -166,7 +171,7 @@ Public Class Form95
         '3つめが終わり
         d7 = 1
         ' This triple leaves out column 2.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d3 Mod i = 0 And d4 Mod i = 0 Then
                 d7 = i
                 ax = 35 * ay
@@ -201,7 +206,7 @@ Public Class Form95
         '4つめが終わり
         d8 = 1
         ' This triple leaves out column 1.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d3 Mod i = 0 And d2 Mod i = 0 And d4 Mod i = 0 Then
                 d8 = i
                 ax = 35 * ay
@@ -237,7 +242,7 @@ Public Class Form95
         d9 = 1
         ' The pairs must come after every triple. Running a pair step first counts a shared factor
         ' twice: for 2, 2, 2 it gives 2×1×1×2 = 4 instead of 2.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d2 Mod i = 0 Then
                 d9 = i
                 ax = 35 * ay
@@ -274,7 +279,7 @@ Public Class Form95
         d10 = 1
         ' Each pair stage uses the values left by all earlier stages, so changing the order
         ' changes both the divisors and the colours.
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d3 Mod i = 0 And d4 Mod i = 0 Then
                 d10 = i
                 ax = 35 * ay
@@ -307,7 +312,7 @@ Public Class Form95
         End If
         '7つめが終わり
         d11 = 1
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d2 Mod i = 0 And d4 Mod i = 0 Then
                 d11 = i
                 ax = 35 * ay
@@ -340,7 +345,7 @@ Public Class Form95
         End If
         '8つめが終わり
         d12 = 1
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d4 Mod i = 0 Then
                 d12 = i
                 ax = 35 * ay
@@ -373,7 +378,7 @@ Public Class Form95
         End If
         '9つめが終わり
         d13 = 1
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d1 Mod i = 0 And d3 Mod i = 0 Then
                 d13 = i
                 ax = 35 * ay
@@ -406,7 +411,7 @@ Public Class Form95
         End If
         '10こめが終わり
         d14 = 1
-        For i = 2 To 100
+        For i = 2 To Math.Max(Math.Max(d1, d2), Math.Max(d3, d4))
             If d2 Mod i = 0 And d3 Mod i = 0 Then
                 d14 = i
                 ax = 35 * ay
@@ -443,15 +448,22 @@ Public Class Form95
         g.DrawString("3つの数の公約数は，緑色", font2, Brushes.Green, 50, 265)
         g.DrawString("2つの数の公約数は，紫色", font2, Brushes.Fuchsia, 50, 290)
         '下の説明
-        C = C + "×" + d1.ToString + "×" + d2.ToString + "×" + d3.ToString + "×" + d4.ToString
-        ' The product is Integer arithmetic, so a result above Integer.MaxValue throws
-        ' OverflowException. C has just had the four leftover quotients appended, so it lists
-        ' every factor multiplied here.
-        Label1.Text = d0 * d5 * d6 * d7 * d8 * d9 * d10 * d11 * d12 * d13 * d14 * d1 * d2 * d3 * d4
+        ' C is still empty when no stage found a divisor, and then takes no leading "×".
+        C = C + If(C = "", "", "×") + d1.ToString + "×" + d2.ToString + "×" + d3.ToString + "×" + d4.ToString
+        ' The product is worked out in BigInteger, as the LCM of four Integers can pass even the
+        ' Long range. C has just had the four leftover quotients appended, so it lists every
+        ' factor multiplied here.
+        Label1.Text = (New System.Numerics.BigInteger(d0) * d5 * d6 * d7 * d8 * d9 * d10 * d11 * d12 * d13 * d14 * d1 * d2 * d3 * d4).ToString
         ' This shows the factor string next to its numeric value, for example "2×3×2×1×3×5×1=180".
         g.DrawString(C + "=" + Label1.Text, font1, Brushes.Black, 0, 320)
         g.DrawString("最小公倍数は　" + Label1.Text, font1, Brushes.Red, 80, 370)
+        g.Dispose()
+        font1.Dispose()
+        font2.Dispose()
+        pen1.Dispose()
         'bmpをPictureBoxのImageプロパティに設定する
+        ' The bitmap shown before is drawn on by nothing else, so it is released here.
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bmp
     End Sub
 

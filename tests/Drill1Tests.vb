@@ -108,4 +108,29 @@ Public Class Drill1Tests
         Forms.Form95.Button1.PerformClick()
         Assert.Equal("180", Forms.Form95.Label1.Text)
     End Sub
+
+    <Fact>
+    Sub LeastCommonMultipleOfLargeDivisorsAndProducts()
+        Forms.Form1.Show()
+        Forms.Form1.Button10.PerformClick()
+        Dim f = Forms.Form95
+        ' A common divisor above 100 is divided out whole.
+        f.TextBox1.Text = "120" : f.TextBox2.Text = "120" : f.TextBox3.Text = "120" : f.TextBox4.Text = "120"
+        f.Button1.PerformClick()
+        Assert.Equal("120", f.Label1.Text)
+        ' Four coprime numbers whose product passes even the Long range.
+        f.TextBox1.Text = "99991" : f.TextBox2.Text = "99989" : f.TextBox3.Text = "99971" : f.TextBox4.Text = "99961"
+        f.Button1.PerformClick()
+        Assert.Equal("99912025897064911969", f.Label1.Text)
+    End Sub
+
+    <Fact>
+    Sub LeastCommonMultipleWithAnEmptyBoxKeepsTheLastResult()
+        Forms.Form1.Show()
+        Forms.Form1.Button10.PerformClick()
+        Forms.Form95.Button1.PerformClick()
+        Forms.Form95.TextBox2.Text = ""
+        Forms.Form95.Button1.PerformClick()
+        Assert.Equal("180", Forms.Form95.Label1.Text)
+    End Sub
 End Class
