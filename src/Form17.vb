@@ -24,18 +24,25 @@ yu1han, yu2han, yu3han As Boolean
     ''' with suffix 1 for the left pan and 2 for the right, and are filled by keisan.
     ''' </summary>
     Dim ti, fun1, en1, doru1, yuro1, fun2, en2, doru2, yuro2 As Integer
-    Declare Function timeGetTime Lib "winmm.dll" () As Long
+    ''' <summary>
+    ''' True while Wait runs, in a demonstration or while Button4 types its sentence. The
+    ''' demonstration and reset buttons then do nothing and the form does not close.
+    ''' </summary>
+    Dim matu As Boolean
+    Declare Function timeGetTime Lib "winmm.dll" () As UInteger
     ''' <summary>
     ''' Busy-waits for waittime milliseconds as measured by timeGetTime. Application.DoEvents keeps
-    ''' the form painting between steps, and it also lets clicks, drags and other buttons run in the
-    ''' middle of a demonstration.
+    ''' the form painting between steps, and it also lets clicks and drags run in the middle of a
+    ''' demonstration; matu keeps another demonstration, a reset or a close from running then.
     ''' </summary>
     Private Sub Wait(ByVal waittime As Long)
         Dim tm As Long
         tm = timeGetTime()
+        matu = True
         Do While timeGetTime() - tm < waittime
             Application.DoEvents()
         Loop
+        matu = False
     End Sub
     ''' <summary>
     ''' Types ss into lab, one more character per step, with ti × 20 ms between steps, then pauses
@@ -44,9 +51,8 @@ yu1han, yu2han, yu3han As Boolean
     ''' </summary>
     Private Sub hyouji(ss As String, lab As Label)
         ' ti is a field, so re-reading the box here also changes the delay used by the caller's
-        ' later Wait calls. TextBox1 must hold a whole number when it is read, because ti is an
-        ' Integer.
-        ti = TextBox1.Text
+        ' later Wait calls. The key filter lets the box be emptied, which Val reads as 0.
+        ti = Val(TextBox1.Text)
         Dim j As Integer
         For j = 1 To ss.Length
             lab.Text = Microsoft.VisualBasic.Left(ss, j)
@@ -344,6 +350,7 @@ yu1han, yu2han, yu3han As Boolean
     ''' Button_TextChanged shows Form27.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If matu Then Exit Sub
         syokiti()
         Button1.Text = "判定前"
         Button1.BackColor = Color.Yellow
@@ -365,6 +372,9 @@ yu1han, yu2han, yu3han As Boolean
     ''' coordinates must match the left-pan values in keisan.
     ''' </summary>
     Private Sub PictureBox4_MouseHover(sender As Object, e As EventArgs) Handles PictureBox4.MouseHover
+        ' Resting here with nothing held drops nothing, so the judgment and the texts stay.
+        If Not (f1han Or f2han Or f3han Or f4han Or f5han Or f6han Or en1han Or en2han Or en3han Or en4han Or en5han Or en6han Or
+            dr1han Or dr2han Or dr3han Or dr4han Or dr5han Or dr6han Or yu1han Or yu2han Or yu3han) Then Exit Sub
         If f1han Then
             f1han = False
             PictureBox6.Left = 296
@@ -492,6 +502,9 @@ yu1han, yu2han, yu3han As Boolean
     ''' sits at Top 215 rather than 195.
     ''' </summary>
     Private Sub PictureBox5_MouseHover(sender As Object, e As EventArgs) Handles PictureBox5.MouseHover
+        ' Resting here with nothing held drops nothing, so the judgment and the texts stay.
+        If Not (f1han Or f2han Or f3han Or f4han Or f5han Or f6han Or en1han Or en2han Or en3han Or en4han Or en5han Or en6han Or
+            dr1han Or dr2han Or dr3han Or dr4han Or dr5han Or dr6han Or yu1han Or yu2han Or yu3han) Then Exit Sub
         If f1han Then
             f1han = False
             PictureBox6.Left = 553
@@ -1607,11 +1620,20 @@ yu1han, yu2han, yu3han As Boolean
     End Sub
 
     ''' <summary>
+    ''' A close that comes while Wait runs is refused, since the caller would go on with the disposed
+    ''' controls.
+    ''' </summary>
+    Private Sub Form17_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = matu
+    End Sub
+
+    ''' <summary>
     ''' Demonstration of rule 1, adding the same mass to both sides. Each step puts a picture on an
     ''' exact slot, waits, and calls tyousa so the beam and equation update.
     ''' </summary>
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        ti = TextBox1.Text
+        If matu Then Exit Sub
+        ti = Val(TextBox1.Text)
         syokiti()
         Label5.Text = "比較1"
         Label5.ForeColor = Color.Red
@@ -1694,7 +1716,8 @@ yu1han, yu2han, yu3han As Boolean
     ''' dollar bag and weight, 21 = 21, leaving 11 = 11 once the weights are gone.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        ti = TextBox1.Text
+        If matu Then Exit Sub
+        ti = Val(TextBox1.Text)
         syokiti()
         Label5.Text = "比較1"
         Label5.ForeColor = Color.Red
@@ -1786,7 +1809,8 @@ yu1han, yu2han, yu3han As Boolean
     ''' more of each, 55 = 55.
     ''' </summary>
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
-        ti = TextBox1.Text
+        If matu Then Exit Sub
+        ti = Val(TextBox1.Text)
         syokiti()
         Label5.Text = "比較1"
         Label5.ForeColor = Color.Red
@@ -1894,7 +1918,8 @@ yu1han, yu2han, yu3han As Boolean
     ''' 33. Two of each are then moved to spots at Left 600 and 700, leaving 11 = 11.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
-        ti = TextBox1.Text
+        If matu Then Exit Sub
+        ti = Val(TextBox1.Text)
         syokiti()
         Label5.Text = "比較1"
         Label5.ForeColor = Color.Red
@@ -2011,7 +2036,8 @@ yu1han, yu2han, yu3han As Boolean
     ''' counts swap and the equation's sides swap with them.
     ''' </summary>
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
-        ti = TextBox1.Text
+        If matu Then Exit Sub
+        ti = Val(TextBox1.Text)
         syokiti()
         Label5.Text = "比較1"
         Label5.ForeColor = Color.Red

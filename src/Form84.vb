@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.Drawing.Imaging
 Public Class Form84
-    Public Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Public Declare Function timeGetTime Lib "winmm.dll" () As UInteger
     ''' <summary>
     ''' Busy-waits while pumping messages with DoEvents, so the picture repaints between fade steps
     ''' and the form stays responsive.
@@ -22,6 +22,9 @@ Public Class Form84
     End Sub
 
     Public Sub jikou()
+        ' Wait lets clicks through, so a second press would start a second fade that asks its
+        ' question again after this run has answered and closed the form.
+        Button1.Enabled = False
         Dim img2 As New Bitmap(PictureBox1.Width, PictureBox1.Height)
         Dim g2 As Graphics = Graphics.FromImage(img2)
 
@@ -54,6 +57,7 @@ Public Class Form84
 
         img3.Dispose()
         g3.Dispose()
+        g2.Dispose()
         Dim dlg As DialogResult = MessageBox.Show("・続ける時は，「はい」を" & vbLf & "　ただし，記録は消去されます。" & vbLf & vbLf & "・終了するときは「いいえ」を" & vbLf & "　ただし，関係のフォームは全てクローズされます。", "", MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk)
         If dlg = Windows.Forms.DialogResult.Yes Then
             ' Yes whitens Form82's picture and sets monsu back to 1.

@@ -74,4 +74,23 @@ Public Class Drill8Tests
         Assert.Equal(1, f.monsu)
         Assert.False(SlotHas(Forms.Form82.PictureBox1, 1, Color.Yellow))
     End Sub
+
+    <Fact>
+    Sub EndPictureShowPressedAgainDuringTheFadeAsksOnce()
+        Dim f = Problem(Nothing)
+        AnswerWhole(f, "0.5")
+        f.monsu = 31
+        Click(f, "Button1")
+        Dim e = Forms.Form84
+        Dim t As New Timer With {.Interval = 500}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               e.Button1.PerformClick()
+                           End Sub
+        ' Once the picture has closed, the restarted drill moves on to problem 5.
+        AddHandler e.FormClosed, Sub() f.monsu = 5
+        t.Start()
+        Answer(Sub() Answer(Sub() e.Button1.PerformClick(), "はい", "Yes"), "はい", "Yes")
+        Assert.Equal(5, f.monsu)
+    End Sub
 End Class

@@ -58,4 +58,47 @@ Public Class LessonTests
         d.Button8.PerformClick()
         Assert.True(Forms.Form27.Visible)
     End Sub
+
+    <Fact>
+    Sub DemonstrationIsNeitherRestartedNorResetNorClosedWhileItPlays()
+        Dim d = Forms.Form17
+        Lesson("Button3")
+        d.TextBox1.Text = "0"
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               d.Button2.PerformClick()
+                               d.Button5.PerformClick()
+                               d.Close()
+                           End Sub
+        t.Start()
+        d.Button3.PerformClick()
+        Assert.False(d.IsDisposed)
+        Assert.Equal("性質2", d.Button5.Text)
+        Assert.Equal("確認済", d.Button3.Text)
+    End Sub
+
+    <Fact>
+    Sub EmptiedDelayBoxPlaysWithoutDelay()
+        Dim d = Forms.Form17
+        Lesson("Button3")
+        d.TextBox1.Text = ""
+        d.Button8.PerformClick()
+        d.Button4.PerformClick()
+        Assert.Equal("確認済", d.Button8.Text)
+        Assert.Equal("等式の左辺と右辺を入れかえても，等式は成り立つ。", d.Label7.Text)
+    End Sub
+
+    <Fact>
+    Sub PanHoverWithNothingHeldKeepsTheJudgment()
+        Dim d = Forms.Form17
+        Lesson("Button3")
+        Place(d.PictureBox12, d.PictureBox4)
+        Place(d.PictureBox18, d.PictureBox5)
+        d.Button1.PerformClick()
+        Raise(d.PictureBox4, "OnMouseHover", EventArgs.Empty)
+        Raise(d.PictureBox5, "OnMouseHover", EventArgs.Empty)
+        Assert.Equal("A=B", d.Label4.Text)
+        Assert.Equal("判定結果", d.Button1.Text)
+    End Sub
 End Class
