@@ -81,6 +81,7 @@ Public Class Drill2Tests
         Assert.True(SlotHas(Forms.Form22.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form22.PictureBox1, 1, Color.LightCyan))
     End Sub
+
     <Fact>
     Sub EnterAfterMarkingByButtonDoesNotMarkAgain()
         Dim f = Problem()

@@ -83,6 +83,7 @@ Public Class Drill3Tests
         Answer(Sub() f.Button1.PerformClick(), "いいえ", "No")
         Assert.True(f.IsDisposed)
     End Sub
+
     <Fact>
     Sub EnterOnNextProblemButtonDoesNotMarkAgain()
         Dim f = Problem()

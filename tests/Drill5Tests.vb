@@ -76,6 +76,7 @@ Public Class Drill5Tests
         Assert.True(SlotHas(Forms.Form52.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form52.PictureBox1, answered, Color.LightCyan))
     End Sub
+
     <Fact>
     Sub EnterMarksNeitherAgainFromNextProblemButtonNorAfterTheSolution()
         Dim f = Problem()

@@ -71,6 +71,7 @@ Public Class Drill6Tests
         Answer(Sub() Click(f, "Button1"), "いいえ", "No")
         Assert.True(f.IsDisposed)
     End Sub
+
     <Fact>
     Sub EnterAfterMarkingByButtonDoesNotMarkAgain()
         Dim f = Problem(Nothing)

@@ -90,6 +90,7 @@ Public Class Drill7Tests
         Answer(Sub() Click(f, "Button1"), "いいえ", "No")
         Assert.True(f.IsDisposed And caption.IsDisposed)
     End Sub
+
     <Fact>
     Sub EnterOnNextProblemButtonMarksNothing()
         Forms.Form1.Show()

@@ -93,6 +93,7 @@ Public Class Drill9Tests
         Assert.True(SlotHas(Forms.Form92.PictureBox1, 1, Color.Pink))
         Assert.False(SlotHas(Forms.Form92.PictureBox1, 1, Color.LightCyan))
     End Sub
+
     <Fact>
     Sub EnterMarksNoProblemTwiceNorOneWhoseSolutionWasShown()
         Dim f = Problem(True)
