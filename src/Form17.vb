@@ -26,20 +26,21 @@ yu1han, yu2han, yu3han As Boolean
     Dim ti, fun1, en1, doru1, yuro1, fun2, en2, doru2, yuro2 As Integer
     ''' <summary>
     ''' True while Wait runs, in a demonstration or while Button4 types its sentence. The
-    ''' demonstration and reset buttons then do nothing and the form does not close.
+    ''' demonstration and reset buttons then do nothing, and a close only hides the form.
     ''' </summary>
     Dim matu As Boolean
     Declare Function timeGetTime Lib "winmm.dll" () As UInteger
     ''' <summary>
     ''' Busy-waits for waittime milliseconds as measured by timeGetTime. Application.DoEvents keeps
     ''' the form painting between steps, and it also lets clicks and drags run in the middle of a
-    ''' demonstration; matu keeps another demonstration, a reset or a close from running then.
+    ''' demonstration; matu keeps another demonstration or a reset from running then. Once the form
+    ''' is hidden by a close, each wait ends at once.
     ''' </summary>
     Private Sub Wait(ByVal waittime As Long)
         Dim tm As Long
         tm = timeGetTime()
         matu = True
-        Do While timeGetTime() - tm < waittime
+        Do While timeGetTime() - tm < waittime And Visible
             Application.DoEvents()
         Loop
         matu = False
@@ -1620,11 +1621,14 @@ yu1han, yu2han, yu3han As Boolean
     End Sub
 
     ''' <summary>
-    ''' A close that comes while Wait runs is refused, since the caller would go on with the disposed
-    ''' controls.
+    ''' A close that comes while Wait runs only hides the form, since the caller would go on with
+    ''' disposed controls. The rest of the run then takes no time, and its handler closes the form.
     ''' </summary>
     Private Sub Form17_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = matu
+        If matu Then
+            e.Cancel = True
+            Hide()
+        End If
     End Sub
 
     ''' <summary>
@@ -1707,6 +1711,7 @@ yu1han, yu2han, yu3han As Boolean
         Button4.Show()
         ' This caption is what Button_TextChanged checks.
         Button3.Text = "確認済"
+        If Not Visible Then Close()
 
     End Sub
 
@@ -1802,6 +1807,7 @@ yu1han, yu2han, yu3han As Boolean
         sn = "等式の両辺から同じ数や式をひいても，等式は成り立つ。"
         Button4.Show()
         Button5.Text = "確認済"
+        If Not Visible Then Close()
     End Sub
 
     ''' <summary>
@@ -1911,6 +1917,7 @@ yu1han, yu2han, yu3han As Boolean
         sn = "等式の両辺に同じ数をかけても，等式は成り立つ。"
         Button4.Show()
         Button6.Text = "確認済"
+        If Not Visible Then Close()
     End Sub
 
     ''' <summary>
@@ -2029,6 +2036,7 @@ yu1han, yu2han, yu3han As Boolean
         Button4.Show()
 
         Button7.Text = "確認済"
+        If Not Visible Then Close()
     End Sub
 
     ''' <summary>
@@ -2110,6 +2118,7 @@ yu1han, yu2han, yu3han As Boolean
         sn = "等式の左辺と右辺を入れかえても，等式は成り立つ。"
         Button4.Show()
         Button8.Text = "確認済"
+        If Not Visible Then Close()
     End Sub
 
     ''' <summary>
@@ -2119,6 +2128,7 @@ yu1han, yu2han, yu3han As Boolean
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Label7.Show()
         hyouji(sn, Label7)
+        If Not Visible Then Close()
     End Sub
 
     ''' <summary>

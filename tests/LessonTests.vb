@@ -60,7 +60,7 @@ Public Class LessonTests
     End Sub
 
     <Fact>
-    Sub DemonstrationIsNeitherRestartedNorResetNorClosedWhileItPlays()
+    Sub DemonstrationIsNeitherRestartedNorResetWhileItPlaysAndAClosePutsOffToItsEnd()
         Dim d = Forms.Form17
         Lesson("Button3")
         d.TextBox1.Text = "0"
@@ -71,11 +71,12 @@ Public Class LessonTests
                                d.Button5.PerformClick()
                                d.Close()
                            End Sub
+        Dim captions As String = ""
+        AddHandler d.FormClosed, Sub() captions = d.Button3.Text & d.Button5.Text
         t.Start()
         d.Button3.PerformClick()
-        Assert.False(d.IsDisposed)
-        Assert.Equal("性質2", d.Button5.Text)
-        Assert.Equal("確認済", d.Button3.Text)
+        Assert.True(d.IsDisposed)
+        Assert.Equal("確認済性質2", captions)
     End Sub
 
     <Fact>
