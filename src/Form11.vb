@@ -1045,77 +1045,77 @@ vbLf & "　分数の符号の切替えは，「+-」でもできます。", "入
     ''' </summary>
     Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim de1, de2, de3, se1 As Integer
-        Dim bunas As String = Math.Abs(buna).ToString
-        Dim bunbs As String = Math.Abs(bunb).ToString
-        Dim goto1 As Integer
+        Dim fugouhaba, tugix, bunhaba, sabun As Integer
+        Dim bunsi As String = Math.Abs(buna).ToString
+        Dim bunbo As String = Math.Abs(bunb).ToString
+        Dim fugou As Integer
         ' A zero numerator gives a product of 0 and takes the minus branch. The callers in this
         ' file pass only nonzero numerators.
         If buna * bunb > 0 Then
-            goto1 = 1
+            fugou = 1
         Else
-            goto1 = -1
+            fugou = -1
         End If
 
         ' fu = 0 never draws a sign, fu = 1 draws "-" only for negative values, and other values
         ' also draw "+" for positive ones.
         If fu = 0 Then
-            de1 = 0
-        ElseIf goto1 = -1 Then
+            fugouhaba = 0
+        ElseIf fugou = -1 Then
             gb.DrawString("-", fnt, Brushes.Black, 0 + 0, 23)
-            de1 = 35
+            fugouhaba = 35
         Else
             If fu = 1 Then
-                de1 = 0
+                fugouhaba = 0
             Else
                 gb.DrawString("+", fnt, Brushes.Black, 0 + 0, 23)
-                de1 = 35
+                fugouhaba = 35
             End If
 
         End If
         ' With a denominator of 1 only the numerator is drawn, and a coefficient of 1 before a
         ' letter is left out, so 1x is shown as x.
         If Math.Abs(bunb) = 1 Then
-            If bunas = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(bunas, fnt, Brushes.Black, de1, 23)
-                    de3 = bunas.Length * 30
-                    de2 = de1 + de3
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    de2 = de1
+                    tugix = fugouhaba
                 End If
             Else
-                gb.DrawString(bunas, fnt, Brushes.Black, de1, 23)
-                de3 = bunas.Length * 30
-                de2 = de1 + de3
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
             ' Centres the shorter part: a 1-digit numerator over a 2-digit denominator is shifted
             ' 15 px.
-            se1 = Math.Abs(bunbs.Length - bunas.Length) * 30 / 2
-            If bunas.Length <= bunbs.Length Then
-                gb.DrawString(bunbs, fnt, Brushes.Black, 0 + 3 + de1, 45)
-                gb.DrawString(bunas, fnt, Brushes.Black, 0 + 3 + se1 + de1, 0)
-                de3 = bunbs.Length * 30 + 13
+            sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+            If bunsi.Length <= bunbo.Length Then
+                gb.DrawString(bunbo, fnt, Brushes.Black, 0 + 3 + fugouhaba, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 0 + 3 + sabun + fugouhaba, 0)
+                bunhaba = bunbo.Length * 30 + 13
             Else
-                gb.DrawString(bunbs, fnt, Brushes.Black, 0 + 3 + de1 + se1, 45)
-                gb.DrawString(bunas, fnt, Brushes.Black, 0 + 3 + de1, 0)
-                de3 = bunas.Length * 30 + 13
+                gb.DrawString(bunbo, fnt, Brushes.Black, 0 + 3 + fugouhaba + sabun, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 0 + 3 + fugouhaba, 0)
+                bunhaba = bunsi.Length * 30 + 13
             End If
 
-            gb.DrawLine(bunpen, 5 + de1, 50, de1 + de3, 50)
-            ' For -3/4: de1 = 35 and de3 = 43, so de2 = 74. The "x" then goes at 74.
-            de2 = de1 + de3 - 4
+            gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+            ' For -3/4: fugouhaba = 35 and bunhaba = 43, so tugix = 74. The "x" then goes at 74.
+            tugix = fugouhaba + bunhaba - 4
         End If
         If moji = "0" Then
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, de2, 15)
-            de2 = de2 + moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix = tugix + moji.Length * 30 + 10
         End If
         ggb.DrawImage(mgbb, xx, yy)
 
 
-        Return de2
+        Return tugix
     End Function
 
     ''' <summary>

@@ -949,37 +949,37 @@ Public Class Form21
     Public Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
         'bun(600, 0, 2, 0, 1) : '2/3の読み込みxx=600,yy=0,buna=2,bunb=0,fu=1の時(分子,分母)
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim sboonhaba As Integer
-        Dim sboonhaba2 As Integer
-        Dim sboonwa As Integer
-        Dim boonsu As String
-        Dim bounbo As String
-        Dim fugoh As Integer
-        boonsu = Math.Abs(buna).ToString
-        bounbo = Math.Abs(bunb).ToString
+        Dim fugouhaba As Integer
+        Dim tugix As Integer
+        Dim bunhaba As Integer
+        Dim bunsi As String
+        Dim bunbo As String
+        Dim fugou As Integer
+        bunsi = Math.Abs(buna).ToString
+        bunbo = Math.Abs(bunb).ToString
         ' A zero numerator makes the product 0, so it is treated as negative.
         If buna * bunb > 0 Then
-            fugoh = 1
+            fugou = 1
         Else
-            fugoh = -1
+            fugou = -1
         End If
         ' fu 0 draws no sign, fu 1 draws only "-", and any other value draws "+" or "-". A sign
         ' takes 35 px.
         If fu = 0 Then
-            sboonhaba = 0
+            fugouhaba = 0
         Else
 
-            If fugoh = -1 Then
+            If fugou = -1 Then
 
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                sboonhaba = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    sboonhaba = 0
+                    fugouhaba = 0
 
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    sboonhaba = 35
+                    fugouhaba = 35
 
                 End If
             End If
@@ -988,43 +988,43 @@ Public Class Form21
         ' A coefficient of ±1 in front of a letter is left out, so 1x is written as "x". With moji
         ' "0" the 1 is drawn.
         If Math.Abs(bunb) = 1 Then
-            If boonsu = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(boonsu, fnt, Brushes.Black, sboonhaba, 23)
-                    sboonwa = boonsu.Length * 30
-                    sboonhaba2 = sboonhaba + sboonwa
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    sboonhaba2 = sboonhaba
+                    tugix = fugouhaba
                 End If
             Else
-                gb.DrawString(boonsu, fnt, Brushes.Black, sboonhaba, 23)
-                sboonwa = boonsu.Length * 30
-                sboonhaba2 = sboonhaba + sboonwa
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
             Dim sabun As Integer
-            ' Example for 12/5: sabun = 15, the denominator is shifted 15 px, sboonwa = 2·30 + 13
-            ' = 73, and the return value is sboonhaba + 69, plus 40 if a one-letter moji follows.
-            sabun = Math.Abs(bounbo.Length - boonsu.Length) * 30 / 2
-            If boonsu.Length <= bounbo.Length Then
-                gb.DrawString(bounbo, fnt, Brushes.Black, 3 + sboonhaba, 45)
-                gb.DrawString(boonsu, fnt, Brushes.Black, 3 + sabun + sboonhaba, 0)
-                sboonwa = bounbo.Length * 30 + 13
+            ' Example for 12/5: sabun = 15, the denominator is shifted 15 px, bunhaba = 2·30 + 13
+            ' = 73, and the return value is fugouhaba + 69, plus 40 if a one-letter moji follows.
+            sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+            If bunsi.Length <= bunbo.Length Then
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                bunhaba = bunbo.Length * 30 + 13
             Else
-                gb.DrawString(bounbo, fnt, Brushes.Black, 3 + sboonhaba + sabun, 45)
-                gb.DrawString(boonsu, fnt, Brushes.Black, 3 + sboonhaba, 0)
-                sboonwa = boonsu.Length * 30 + 13
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                bunhaba = bunsi.Length * 30 + 13
             End If
-            gb.DrawLine(bunpen, 5 + sboonhaba, 50, sboonhaba + sboonwa, 50)
-            sboonhaba2 = sboonhaba + sboonwa - 4
+            gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+            tugix = fugouhaba + bunhaba - 4
         End If
         If moji = "0" Then
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, sboonhaba2, 15)
-            sboonhaba2 = sboonhaba2 + moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix = tugix + moji.Length * 30 + 10
         End If
         ggb.DrawImage(mgbb, xx, yy)
-        Return sboonhaba2
+        Return tugix
     End Function
 
     ''' <summary>

@@ -947,34 +947,34 @@ mondai123454321:
     ''' bun(x, y, 3, 1, 0, "x") draws "3x" and returns 30 + 30 + 10 = 70.
     ''' </summary>
     Public Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
-        Dim bunsifu, bunba, bunbb, bunleft, buntoukou, bunbu, bunpsu As Integer
-        Dim bunsa, bunsb, bunnasa As String
+        Dim fugouhaba, bunhaba, sabun, tugix, bunbu, fugou As Integer
+        Dim bunsi, bunbo, bunnasa As String
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        bunsa = Math.Abs(buna).ToString
-        bunsb = Math.Abs(bunb).ToString
+        bunsi = Math.Abs(buna).ToString
+        bunbo = Math.Abs(bunb).ToString
 
         ' This is the sign of the whole fraction; the digits themselves are drawn from absolute
         ' values.
         If buna * bunb > 0 Then
-            bunpsu = 1
+            fugou = 1
         Else
-            bunpsu = -1
+            fugou = -1
         End If
 
         ' fu 0 suppresses the sign, fu 1 shows only a minus, and any other fu also shows "+". A
         ' shown sign takes 35 px.
         If fu = 0 Then
-            bunsifu = 0
+            fugouhaba = 0
         Else
-            If bunpsu = -1 Then
+            If fugou = -1 Then
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                bunsifu = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    bunsifu = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    bunsifu = 35
+                    fugouhaba = 35
                 End If
             End If
         End If
@@ -982,20 +982,20 @@ mondai123454321:
         ' A denominator of ±1 prints as a whole number, and a coefficient of 1 is omitted when a
         ' variable follows. moji "0" means no variable.
         If Math.Abs(bunb) = 1 Then
-            If CDbl(bunsa) = 1 Then
+            If CDbl(bunsi) = 1 Then
                 If moji = "0" Then
 
-                    gb.DrawString(bunsa, fnt, Brushes.Black, bunsifu, 23)
-                    bunba = bunsa.Length * 30
-                    buntoukou = bunsifu + bunba
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    buntoukou = bunsifu
+                    tugix = fugouhaba
                 End If
 
             Else
-                gb.DrawString(bunsa, fnt, Brushes.Black, bunsifu, 23)
-                bunba = bunsa.Length * 30
-                buntoukou = bunsifu + bunba
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
 
 
@@ -1003,33 +1003,33 @@ mondai123454321:
 
             ' Half the digit-count difference times 30 centres the shorter part. The numerator is
             ' drawn at y 0, the denominator at y 45, and the bar at y 50.
-            bunleft = Math.Abs(bunsb.Length - bunsa.Length) * 30 / 2
-            If bunsa.Length <= bunsb.Length Then
-                gb.DrawString(bunsb, fnt, Brushes.Black, 3 + bunsifu, 45)
-                gb.DrawString(bunsa, fnt, Brushes.Black, 3 + bunleft + bunsifu, 0)
-                bunbb = bunsb.Length * 30 + 13
+            sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+            If bunsi.Length <= bunbo.Length Then
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                bunhaba = bunbo.Length * 30 + 13
 
             Else
-                gb.DrawString(bunsb, fnt, Brushes.Black, 3 + bunsifu + bunleft, 45)
-                gb.DrawString(bunsa, fnt, Brushes.Black, 3 + bunsifu, 0)
-                bunbb = bunsa.Length * 30 + 13
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                bunhaba = bunsi.Length * 30 + 13
             End If
 
-            gb.DrawLine(bunpen, 5 + bunsifu, 50, bunsifu + bunbb, 50)
-            buntoukou = bunsifu + bunbb - 4
+            gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+            tugix = fugouhaba + bunhaba - 4
 
         End If
         ' The variable's width again assumes 30 px per character, plus 10 px of spacing.
         If moji = "0" Then
             GoTo bun1
         End If
-        gb.DrawString(moji, fnmoji, Brushes.Black, buntoukou, 15)
-        buntoukou = buntoukou + moji.Length * 30 + 10
+        gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+        tugix = tugix + moji.Length * 30 + 10
 
 bun1:
         ggb.DrawImage(mgbb, xx, yy)
 
-        Return buntoukou
+        Return tugix
     End Function
 
     ''' <summary>

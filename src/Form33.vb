@@ -117,67 +117,67 @@ Public Class Form33
     ''' </summary>
     Function bun(ByVal xx As Integer, ByVal yy As Integer, ByVal buna As Integer, ByVal bunb As Integer, ByVal fu As Integer, ByVal moji As String) As Integer
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim bunatorui As String = Math.Abs(buna).ToString : Dim bunbtorui As String = Math.Abs(bunb).ToString : Dim buntorui As String
-        Dim x0 As Integer
-        Dim k1 As Integer : Dim k2 As Integer : Dim gouteki As Integer
+        Dim bunsi As String = Math.Abs(buna).ToString : Dim bunbo As String = Math.Abs(bunb).ToString : Dim buntorui As String
+        Dim fugouhaba As Integer
+        Dim bunhaba As Integer : Dim tugix As Integer : Dim fugou As Integer
         ' Zero counts as positive; for large values the product overflows Integer and throws.
-        If buna * bunb >= 0 Then gouteki = 1 Else gouteki = -1
+        If buna * bunb >= 0 Then fugou = 1 Else fugou = -1
         ' fu 0 gives no sign, fu 1 only "-", other values "-" or "+".
         If fu = 0 Then
-            x0 = 0
+            fugouhaba = 0
         Else
-            If gouteki = -1 Then
-                gb.DrawString("-", fnt, Brushes.Black, 0, 23) : x0 = 35
+            If fugou = -1 Then
+                gb.DrawString("-", fnt, Brushes.Black, 0, 23) : fugouhaba = 35
             Else
                 If fu = 1 Then
-                    x0 = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    x0 = 35
+                    fugouhaba = 35
                 End If
             End If
         End If
         ' A denominator of 1 or -1 prints a whole number; beside a letter a numerator of 1 is
         ' dropped, so 1x shows as x.
         If Math.Abs(bunb) = 1 Then
-            If bunatorui = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(bunatorui, fnt, Brushes.Black, x0, 23) : k1 = bunatorui.Length * 30 : k2 = x0 + k1
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23) : bunhaba = bunsi.Length * 30 : tugix = fugouhaba + bunhaba
                 Else
-                    k2 = x0
+                    tugix = fugouhaba
                 End If
             Else
-                gb.DrawString(bunatorui, fnt, Brushes.Black, x0, 23) : k1 = bunatorui.Length * 30 : k2 = x0 + k1
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23) : bunhaba = bunsi.Length * 30 : tugix = fugouhaba + bunhaba
             End If
         Else
             If buna = 0 Then
-                gb.DrawString("0", fnt, Brushes.Black, x0, 23) : k2 = 30
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23) : tugix = 30
             Else
                 If buna = 0 Then
-                    gb.DrawString("0", fnt, Brushes.Black, x0, 23) : k2 = 30
+                    gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23) : tugix = 30
                 Else
                     ' Centers the shorter number: 7 over 12 shifts the 7 by 15 pixels; a gap of
                     ' three digits gives 22.5, stored as 22.
-                    Dim h1 As Integer = Math.Abs(bunbtorui.Length - bunatorui.Length) * 30 / 2
-                    If bunatorui.Length <= bunbtorui.Length Then
-                        gb.DrawString(bunbtorui, fnt, Brushes.Black, 3 + x0, 45) : gb.DrawString(bunatorui, fnt, Brushes.Black, 3 + h1 + x0, 0)
-                        k1 = bunbtorui.Length * 30 + 13
+                    Dim sabun As Integer = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+                    If bunsi.Length <= bunbo.Length Then
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45) : gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                        bunhaba = bunbo.Length * 30 + 13
                     Else
-                        gb.DrawString(bunbtorui, fnt, Brushes.Black, 3 + x0 + h1, 45) : gb.DrawString(bunatorui, fnt, Brushes.Black, 3 + x0, 0)
-                        k1 = bunatorui.Length * 30 + 13
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45) : gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                        bunhaba = bunsi.Length * 30 + 13
                     End If
-                    gb.DrawLine(bunpen, 5 + x0, 50, x0 + k1, 50)
-                    k2 = x0 + k1 - 4
+                    gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+                    tugix = fugouhaba + bunhaba - 4
                 End If
             End If
         End If
-        ' "0" marks no letter; a letter moves k2 on by 30 per character plus 10.
+        ' "0" marks no letter; a letter moves tugix on by 30 per character plus 10.
         If moji = "0" Then
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, k2, 15)
-            k2 += moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix += moji.Length * 30 + 10
         End If
-        ggb.DrawImage(mgbb, xx, yy) : Return k2
+        ggb.DrawImage(mgbb, xx, yy) : Return tugix
     End Function
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Form16.Show()

@@ -882,68 +882,68 @@ Public Class Form41
     Public Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
 
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim cha1, cha2, cha3, cha4 As Integer
-        Dim cha5, cha6 As String
-        cha5 = Math.Abs(buna).ToString
-        cha6 = Math.Abs(bunb).ToString
+        Dim fugouhaba, tugix, bunhaba, fugou, sabun As Integer
+        Dim bunsi, bunbo As String
+        bunsi = Math.Abs(buna).ToString
+        bunbo = Math.Abs(bunb).ToString
         If buna * bunb > 0 Then
-            cha4 = 1
+            fugou = 1
         Else
-            cha4 = -1
+            fugou = -1
         End If
         If fu = 0 Then
-            cha1 = 0
-        ElseIf cha4 = -1 Then
+            fugouhaba = 0
+        ElseIf fugou = -1 Then
             gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-            cha1 = 35
+            fugouhaba = 35
         Else
             If fu = 1 Then
-                cha1 = 0
+                fugouhaba = 0
             Else
                 gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                cha1 = 35
+                fugouhaba = 35
             End If
         End If
         ' A denominator of ±1 draws a whole number; a coefficient of 1 is dropped when a letter
         ' follows.
         If Math.Abs(bunb) = 1 Then
-            If cha5 = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(cha5, fnt, Brushes.Black, cha1, 23)
-                    cha3 = cha5.Length * 30
-                    cha2 = cha1 + cha3
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    cha2 = cha1
+                    tugix = fugouhaba
                 End If
 
             Else
-                gb.DrawString(cha5, fnt, Brushes.Black, cha1, 23)
-                cha3 = cha5.Length * 30
-                cha2 = cha1 + cha3
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
             ' Half the digit-count difference, at 30 px per digit, centres the shorter part over
             ' the longer one.
-            cha4 = Math.Abs(cha6.Length - cha5.Length) * 30 / 2
-            If cha5.Length <= cha6.Length Then
-                gb.DrawString(cha6, fnt, Brushes.Black, 3 + cha1, 45)
-                gb.DrawString(cha5, fnt, Brushes.Black, 3 + cha4 + cha1, 0)
-                cha3 = cha6.Length * 30 + 13
+            sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+            If bunsi.Length <= bunbo.Length Then
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                bunhaba = bunbo.Length * 30 + 13
             Else
-                gb.DrawString(cha6, fnt, Brushes.Black, 3 + cha1 + cha4, 45)
-                gb.DrawString(cha5, fnt, Brushes.Black, 3 + cha1, 0)
-                cha3 = cha5.Length * 30 + 13
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                bunhaba = bunsi.Length * 30 + 13
             End If
-            gb.DrawLine(bunpen, 5 + cha1, 50, cha1 + cha3, 50)
-            cha2 = cha1 + cha3 - 4
+            gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+            tugix = fugouhaba + bunhaba - 4
         End If
         If moji = "0" Then
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, cha2, 15)
-            cha2 = cha2 + moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix = tugix + moji.Length * 30 + 10
         End If
         ggb.DrawImage(mgbb, xx, yy)
-        Return cha2
+        Return tugix
     End Function
     Private Sub TextBox5_LostFocus(sender As Object, e As EventArgs) Handles TextBox5.LostFocus
         gamen = True

@@ -1380,40 +1380,39 @@ Public Class Form51
 
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
 
-        ' These locals hide the form fields of the same name.
-        Dim sdis1, sdis2, sstart, sdism As Integer
+        Dim bunhaba, sabun, fugouhaba, tugix As Integer
 
-        Dim waza2 As String = Math.Abs(buna).ToString
+        Dim bunsi As String = Math.Abs(buna).ToString
 
-        Dim waza4 As String = Math.Abs(bunb).ToString
+        Dim bunbo As String = Math.Abs(bunb).ToString
 
-        Dim koyaku As Integer
+        Dim fugou As Integer
 
         ' The sign comes from the product, so it is drawn once and both parts are drawn as
         ' absolute values.
         If buna * bunb < 0 Then
-            koyaku = -1
+            fugou = -1
         Else
-            koyaku = 1
+            fugou = 1
         End If
 
         If fu = 0 Then
-            sstart = 0
+            fugouhaba = 0
         Else
 
-            If koyaku = -1 Then
+            If fugou = -1 Then
 
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                sstart = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
 
-                    sstart = 0
+                    fugouhaba = 0
                 Else
 
 
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    sstart = 35
+                    fugouhaba = 35
 
                 End If
             End If
@@ -1422,51 +1421,51 @@ Public Class Form51
         ' A denominator of 1 is drawn as a whole number. A coefficient of 1 before a variable is
         ' left out, so 1/1 x reads "x".
         If Math.Abs(bunb) = 1 Then
-            If CDbl(waza2) = 1 Then
+            If CDbl(bunsi) = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(waza2, fnt, Brushes.Black, sstart, 23)
-                    sdis1 = waza2.Length * 30
-                    sdism = sstart + sdis1
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
 
-                    sdism = sstart
+                    tugix = fugouhaba
 
                 End If
             Else
-                gb.DrawString(waza2, fnt, Brushes.Black, sstart, 23)
-                sdis1 = waza2.Length * 30
-                sdism = sstart + sdis1
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
 
 
             If buna = 0 Then
 
-                gb.DrawString("0", fnt, Brushes.Black, sstart, 23)
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
 
             Else
 
                 ' Centres the shorter part. Each digit is about 30 px wide, so "3" over "14"
                 ' shifts the "3" by 15 px.
-                sdis2 = (Math.Abs(waza4.Length - waza2.Length) * 30) / 2
+                sabun = (Math.Abs(bunbo.Length - bunsi.Length) * 30) / 2
 
-                If waza2.Length <= waza4.Length Then
+                If bunsi.Length <= bunbo.Length Then
 
-                    gb.DrawString(waza4, fnt, Brushes.Black, sstart + 3, 45)
-                    gb.DrawString(waza2, fnt, Brushes.Black, sstart + 3 + sdis2, 0)
+                    gb.DrawString(bunbo, fnt, Brushes.Black, fugouhaba + 3, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba + 3 + sabun, 0)
 
-                    sdis1 = waza4.Length * 30 + 13
+                    bunhaba = bunbo.Length * 30 + 13
                 Else
 
-                    gb.DrawString(waza4, fnt, Brushes.Black, sstart + 3 + sdis2, 45)
-                    gb.DrawString(waza2, fnt, Brushes.Black, sstart + 3, 0)
+                    gb.DrawString(bunbo, fnt, Brushes.Black, fugouhaba + 3 + sabun, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba + 3, 0)
 
-                    sdis1 = waza2.Length * 30 + 13
+                    bunhaba = bunsi.Length * 30 + 13
                 End If
 
-                gb.DrawLine(bunpen, sstart + 5, 50, sstart + sdis1, 50)
+                gb.DrawLine(bunpen, fugouhaba + 5, 50, fugouhaba + bunhaba, 50)
 
-                sdism = sstart + sdis1 - 4
+                tugix = fugouhaba + bunhaba - 4
             End If
 
         End If
@@ -1477,19 +1476,19 @@ Public Class Form51
 
             If buna = 0 Then
 
-                sdism = sdism + 5
+                tugix = tugix + 5
 
             Else
 
-                gb.DrawString(moji, fnmoji, Brushes.Black, sdism, 15)
-                sdism = sdism + (moji.Length) * 30 + 10
+                gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+                tugix = tugix + (moji.Length) * 30 + 10
 
             End If
         End If
 
         ggb.DrawImage(mgbb, xx, yy)
 
-        Return sdism
+        Return tugix
     End Function
 
     Private Sub TextBox5_LostFocus(sender As Object, e As EventArgs) Handles TextBox5.LostFocus

@@ -1119,39 +1119,39 @@ Public Class Form61
     ''' </summary>
     Function bun(ByVal xx As Integer, ByVal yy As Integer, ByVal buna As Integer, ByVal bunb As Integer, ByVal fu As Integer, ByVal moji As String) As Integer
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim f1 As String
-        Dim f2 As String
-        Dim fusu As Integer
+        Dim bunsi As String
+        Dim bunbo As String
+        Dim fugou As Integer
 
-        f1 = Abs(buna).ToString()
-        f2 = Abs(bunb).ToString()
+        bunsi = Abs(buna).ToString()
+        bunbo = Abs(bunb).ToString()
         ' The sign comes from buna and bunb together, so a negative denominator still gives a
         ' negative term.
         If buna * bunb >= 0 Then
-            fusu = 1
+            fugou = 1
         Else
-            fusu = -1
+            fugou = -1
         End If
 
-        Dim fuitiz, sutiz, bunsyoz, bunsiz As Integer
+        Dim fugouhaba, sutiz, bunhaba, tugix As Integer
         ' fu 0 draws no sign, fu 1 draws only "-", and any other fu draws "+" or "-". A sign takes
         ' 35 pixels.
         If fu = 0 Then
-            fuitiz = 0
+            fugouhaba = 0
         Else
-            If fusu = -1 Then
+            If fugou = -1 Then
 
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                fuitiz = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
 
-                    fuitiz = 0
+                    fugouhaba = 0
 
                 Else
 
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    fuitiz = 35
+                    fugouhaba = 35
 
                 End If
             End If
@@ -1160,46 +1160,46 @@ Public Class Form61
         ' A denominator of ±1 is drawn as a whole number, and a coefficient of 1 is left out in
         ' front of a variable.
         If Abs(bunb) = 1 Then
-            If f1 = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
 
-                    gb.DrawString(f1, fnt, Brushes.Black, fuitiz, 23)
-                    bunsyoz = f1.Length * 30
-                    bunsiz = fuitiz + bunsyoz
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
 
-                    bunsiz = fuitiz
+                    tugix = fugouhaba
                 End If
             Else
 
-                gb.DrawString(f1, fnt, Brushes.Black, fuitiz, 23)
-                bunsyoz = f1.Length * 30
-                bunsiz = fuitiz + bunsyoz
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
 
             If buna = 0 Then
-                gb.DrawString("0", fnt, Brushes.Black, fuitiz, 23)
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
             Else
-                Dim buna1, bunb1 As Integer
+                Dim buna1, sabun As Integer
                 ' The shorter of numerator and denominator is centred by half the length
                 ' difference. For example, 12/5 shifts the 5 by 15 pixels, the bar is 73 pixels,
                 ' and the return value is 69 before the variable is added.
-                bunb1 = Abs(f2.Length - f1.Length) * 30 / 2
-                If f1.Length <= f2.Length Then
+                sabun = Abs(bunbo.Length - bunsi.Length) * 30 / 2
+                If bunsi.Length <= bunbo.Length Then
 
-                    gb.DrawString(f2, fnt, Brushes.Black, 3 + fuitiz, 45)
-                    gb.DrawString(f1, fnt, Brushes.Black, 3 + bunb1 + fuitiz, 0)
-                    bunsyoz = f2.Length * 30 + 13
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                    bunhaba = bunbo.Length * 30 + 13
                 Else
 
-                    gb.DrawString(f2, fnt, Brushes.Black, 3 + fuitiz + bunb1, 45)
-                    gb.DrawString(f1, fnt, Brushes.Black, 3 + fuitiz, 0)
-                    bunsyoz = f1.Length * 30 + 13
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                    bunhaba = bunsi.Length * 30 + 13
                 End If
 
-                gb.DrawLine(bunpen, 5 + fuitiz, 50, fuitiz + bunsyoz, 50)
-                bunsiz = fuitiz + bunsyoz - 4
+                gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+                tugix = fugouhaba + bunhaba - 4
             End If
         End If
         ' A zero numerator with a variable draws no variable and only adds 5 pixels.
@@ -1208,16 +1208,16 @@ Public Class Form61
 
             If buna = 0 Then
 
-                bunsiz = bunsiz + 5
+                tugix = tugix + 5
             Else
 
-                gb.DrawString(moji, fnmoji, Brushes.Black, bunsiz, 15)
-                bunsiz = bunsiz + (moji.Length * 30) + 10
+                gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+                tugix = tugix + (moji.Length * 30) + 10
             End If
         End If
 
         ggb.DrawImage(mgbb, xx, yy)
-        Return bunsiz
+        Return tugix
     End Function
 
     ''' <summary>

@@ -1098,82 +1098,82 @@ Public Class Form71
     ''' </summary>
     Public Function bun(ByVal xx As Integer, ByVal yy As Integer, ByVal buna As Integer, ByVal bunb As Integer, ByVal fu As Integer, ByVal moji As String) As Integer
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim buna2 As String = Math.Abs(buna).ToString
-        Dim bunb2 As String = Math.Abs(bunb).ToString
-        Dim ibun As Integer
-        Dim sisuu As Integer
-        Dim fue As Integer
-        Dim dummy As Integer
+        Dim bunsi As String = Math.Abs(buna).ToString
+        Dim bunbo As String = Math.Abs(bunb).ToString
+        Dim fugou As Integer
+        Dim tugix As Integer
+        Dim fugouhaba As Integer
+        Dim bunhaba As Integer
         ' The sign is taken from the product, so a zero value counts as positive.
         If buna * bunb >= 0 Then
-            ibun = 1
+            fugou = 1
         Else
-            ibun = -1
+            fugou = -1
         End If
         If fu = 0 Then
-            fue = 0
+            fugouhaba = 0
         Else
-            If ibun = -1 Then
+            If fugou = -1 Then
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                fue = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    fue = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    fue = 35
+                    fugouhaba = 35
                 End If
             End If
         End If
         ' A denominator of ±1 is drawn as a whole number. A numerator of 1 before a variable is
         ' left out.
         If Math.Abs(bunb) = 1 Then
-            If buna2 = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
 
-                    gb.DrawString(buna2, fnt, Brushes.Black, fue, 23)
-                    dummy = buna2.Length * 30
-                    sisuu = fue + dummy
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    sisuu = fue
+                    tugix = fugouhaba
                 End If
             Else
-                gb.DrawString(buna2, fnt, Brushes.Black, fue, 23)
-                dummy = buna2.Length * 30
-                sisuu = fue + dummy
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
             If buna = 0 Then
-                gb.DrawString("0", fnt, Brushes.Black, fue, 23)
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
             Else
                 ' The shorter of numerator and denominator is shifted by half the digit difference
-                ' times 30 px. Example: buna -3, bunb 4, fu 1 draws "-" at 0 with fue 35, the bar
+                ' times 30 px. Example: buna -3, bunb 4, fu 1 draws "-" at 0 with fugouhaba 35, the bar
                 ' from 40 to 78, and returns 74, or 114 after an "x".
-                Dim c As Integer = Math.Abs(bunb2.Length - buna2.Length) * 30 / 2
-                If buna2.Length <= bunb2.Length Then
-                    gb.DrawString(bunb2, fnt, Brushes.Black, 3 + fue, 45)
-                    gb.DrawString(buna2, fnt, Brushes.Black, 3 + c + fue, 0)
-                    dummy = bunb2.Length * 30 + 13
+                Dim sabun As Integer = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+                If bunsi.Length <= bunbo.Length Then
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                    bunhaba = bunbo.Length * 30 + 13
                 Else
-                    gb.DrawString(bunb2, fnt, Brushes.Black, 3 + fue + c, 45)
-                    gb.DrawString(buna2, fnt, Brushes.Black, 3 + fue, 0)
-                    dummy = buna2.Length * 30 + 13
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                    bunhaba = bunsi.Length * 30 + 13
                 End If
-                gb.DrawLine(bunpen, 5 + fue, 50, fue + dummy, 50)
-                sisuu = fue + dummy - 4
+                gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+                tugix = fugouhaba + bunhaba - 4
             End If
         End If
         If moji = "0" Then
         Else
             If buna = 0 Then
-                sisuu = sisuu + 5
+                tugix = tugix + 5
             Else
-                gb.DrawString(moji, fnmoji, Brushes.Black, sisuu, 15)
-                sisuu = sisuu + moji.Length * 30 + 10
+                gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+                tugix = tugix + moji.Length * 30 + 10
             End If
         End If
         ggb.DrawImage(mgbb, xx, yy)
-        Return sisuu
+        Return tugix
     End Function
 
     Private Sub TextBox5_LostFocus(sender As Object, e As EventArgs) Handles TextBox5.LostFocus

@@ -231,15 +231,15 @@ Public Class Form73
     ''' </summary>
     Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim bmojiti As Integer
-        Dim fuiti As Integer
-        Dim yotei As Integer
-        Dim bmoji1 As Integer
+        Dim fugouhaba As Integer
+        Dim sabun As Integer
+        Dim bunhaba As Integer
+        Dim tugix As Integer
         Dim fugou As Integer
-        Dim buns As String
-        Dim bunm As String
-        buns = Math.Abs(buna).ToString
-        bunm = Math.Abs(bunb).ToString
+        Dim bunsi As String
+        Dim bunbo As String
+        bunsi = Math.Abs(buna).ToString
+        bunbo = Math.Abs(bunb).ToString
         ' A zero numerator or denominator counts as positive, so no minus sign is drawn for it.
         If buna * bunb >= 0 Then
             fugou = 1
@@ -249,77 +249,77 @@ Public Class Form73
         ' fu 0 draws no sign even for a negative value, fu 1 draws only "-", and any other value
         ' draws "+" or "-". A drawn sign takes 35 px.
         If fu = 0 Then
-            bmojiti = 0
+            fugouhaba = 0
         Else
             If fugou = -1 Then
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                bmojiti = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    bmojiti = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    bmojiti = 35
+                    fugouhaba = 35
                 End If
             End If
         End If
         ' A denominator of ±1 is drawn as a whole number. A 1 in front of a letter is left out, so
         ' 1x shows as x.
         If Math.Abs(bunb) = 1 Then
-            If buns = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(buns, fnt, Brushes.Black, bmojiti, 23)
-                    yotei = buns.Length * 30
-                    bmoji1 = bmojiti + yotei
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    bmoji1 = bmojiti
+                    tugix = fugouhaba
                 End If
 
             Else
-                gb.DrawString(buns, fnt, Brushes.Black, bmojiti, 23)
-                yotei = buns.Length * 30
-                bmoji1 = bmojiti + yotei
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
 
         Else
             If buna = 0 Then
-                gb.DrawString("0", fnt, Brushes.Black, bmojiti, 23)
-                bmoji1 = 30
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
+                tugix = 30
             Else
                 If buna = 0 Then
-                    gb.DrawString("0", fnt, Brushes.Black, bmojiti, 23)
-                    bmoji1 = 30
+                    gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
+                    tugix = 30
                 Else
                     ' Centres the shorter string against the longer one by half the length
                     ' difference at 30 px per character. This is always a multiple of 15: "3" over
                     ' "12" shifts the numerator by 15.
-                    fuiti = Math.Abs(bunm.Length - buns.Length) * 30 / 2
-                    If buns.Length <= bunm.Length Then
-                        gb.DrawString(bunm, fnt, Brushes.Black, 3 + bmojiti, 45)
-                        gb.DrawString(buns, fnt, Brushes.Black, 3 + fuiti + bmojiti, 0)
-                        yotei = bunm.Length * 30 + 13
+                    sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+                    If bunsi.Length <= bunbo.Length Then
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                        gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                        bunhaba = bunbo.Length * 30 + 13
                     Else
-                        gb.DrawString(bunm, fnt, Brushes.Black, 3 + bmojiti + fuiti, 45)
-                        gb.DrawString(buns, fnt, Brushes.Black, 3 + bmojiti, 0)
-                        yotei = buns.Length * 30 + 13
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                        gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                        bunhaba = bunsi.Length * 30 + 13
                     End If
-                    gb.DrawLine(bunpen, 5 + bmojiti, 50, bmojiti + yotei, 50)
+                    gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
                     ' Returns the x just past what was drawn, measured from the left of mgbb, not
                     ' from xx.
-                    bmoji1 = bmojiti + yotei - 4
+                    tugix = fugouhaba + bunhaba - 4
                 End If
             End If
         End If
 
         If moji = "0" Then
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, bmoji1, 15)
-            bmoji1 = bmoji1 + (moji.Length * 30) + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix = tugix + (moji.Length * 30) + 10
         End If
         ' All of mgbb, white background included, is pasted, so it covers whatever bunvas already
         ' holds under it.
         ggb.DrawImage(mgbb, xx, yy)
-        bun = bmoji1
+        bun = tugix
     End Function
 
 

@@ -1278,89 +1278,89 @@ Public Class Form81
   ''' </summary>
   Function bun(xx As Integer, yy As Integer, buna As Integer, bunb As Integer, fu As Integer, moji As String) As Integer
     gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-    Dim px As Integer
-    Dim fuka As String = Math.Abs(buna).ToString
-    Dim bunb2 As String = Math.Abs(bunb).ToString
-    Dim fug As Integer
+    Dim fugouhaba As Integer
+    Dim bunsi As String = Math.Abs(buna).ToString
+    Dim bunbo As String = Math.Abs(bunb).ToString
+    Dim fugou As Integer
 
     ' Zero counts as positive.
     If buna * bunb >= 0 Then
-      fug = 1
+      fugou = 1
     Else
-      fug = -1
+      fugou = -1
     End If
 
     ' fu 0 draws no sign, fu 1 draws only a minus, and other values draw + or −. A drawn sign adds
     ' 35 px.
     If fu = 0 Then
-      px = 0
+      fugouhaba = 0
     Else
-      If fug = -1 Then
+      If fugou = -1 Then
         gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-        px = 35
+        fugouhaba = 35
       Else
         If fu = 1 Then
-          px = 0
+          fugouhaba = 0
         Else
           gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-          px = 35
+          fugouhaba = 35
         End If
       End If
 
     End If
 
-    Dim ux As Integer
-    Dim px2 As Integer
+    Dim bunhaba As Integer
+    Dim tugix As Integer
 
     ' With a denominator of 1, a coefficient 1 is left out before a letter. When moji is "0", the
     ' 1 is drawn as a constant.
     If Math.Abs(bunb) = 1 Then
-      If fuka = 1 Then
+      If bunsi = 1 Then
         If moji = "0" Then
-          gb.DrawString(fuka, fnt, Brushes.Black, px, 23)
-          ux = fuka.Length * 30
-          px2 = px + ux
+          gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+          bunhaba = bunsi.Length * 30
+          tugix = fugouhaba + bunhaba
         Else
-          px2 = px
+          tugix = fugouhaba
         End If
       Else
-        gb.DrawString(fuka, fnt, Brushes.Black, px, 23)
-        ux = fuka.Length * 30
-        px2 = px + ux
+        gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+        bunhaba = bunsi.Length * 30
+        tugix = fugouhaba + bunhaba
       End If
     Else
       If buna = 0 Then
-        gb.DrawString("0", fnt, Brushes.Black, px, 23)
+        gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
       Else
         ' Centers the shorter part at 30 px per digit, e.g. "3" over "14" shifts the 3 by 15.
-        Dim ux2 As Integer = (Math.Abs(bunb2.Length - fuka.Length) * 30) / 2
-        If fuka.Length <= bunb2.Length Then
-          gb.DrawString(bunb2, fnt, Brushes.Black, 3 + px, 45)
-          gb.DrawString(fuka, fnt, Brushes.Black, 3 + ux2 + px, 0)
-          ux = bunb2.Length * 30 + 13
+        Dim sabun As Integer = (Math.Abs(bunbo.Length - bunsi.Length) * 30) / 2
+        If bunsi.Length <= bunbo.Length Then
+          gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+          gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+          bunhaba = bunbo.Length * 30 + 13
         Else
-          gb.DrawString(bunb2, fnt, Brushes.Black, 3 + px + ux2, 45)
-          gb.DrawString(fuka, fnt, Brushes.Black, 3 + px, 0)
-          ux = fuka.Length * 30 + 13
+          gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+          gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+          bunhaba = bunsi.Length * 30 + 13
         End If
-        gb.DrawLine(bunpen, 5 + px, 50, px + ux, 50)
-        px2 = px + ux - 4
+        gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+        tugix = fugouhaba + bunhaba - 4
       End If
     End If
 
     If moji = "0" Then
     Else
       If buna = 0 Then
-        px2 += 5
+        tugix += 5
       Else
-        gb.DrawString(moji, fnmoji, Brushes.Black, px2, 15)
-        px2 += moji.Length * 30 + 10
+        gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+        tugix += moji.Length * 30 + 10
       End If
 
     End If
 
     ggb.DrawImage(mgbb, xx, yy)
-    Return px2
+    Return tugix
   End Function
 
   ''' <summary>

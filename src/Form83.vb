@@ -374,32 +374,32 @@ Public Class Form83
 
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
 
-        Dim numw, bunmong, numwa, numwb, buntate As Integer
+        Dim fugouhaba, tugix, bunhaba, sabun, fugou As Integer
 
-        Dim bunmonga As String
-        Dim numwas As String
-        bunmonga = Math.Abs(buna).ToString
-        numwas = Math.Abs(bunb).ToString
+        Dim bunsi As String
+        Dim bunbo As String
+        bunsi = Math.Abs(buna).ToString
+        bunbo = Math.Abs(bunb).ToString
         ' The sign comes from the product, so a zero part counts as positive. Both parts are then
         ' drawn as absolute values.
         If buna * bunb >= 0 Then
-            buntate = 1
+            fugou = 1
         Else
-            buntate = -1
+            fugou = -1
         End If
 
         If fu = 0 Then
-            numw = 0
+            fugouhaba = 0
         Else
-            If buntate = -1 Then
+            If fugou = -1 Then
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                numw = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    numw = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    numw = 35
+                    fugouhaba = 35
                 End If
             End If
         End If
@@ -407,47 +407,47 @@ Public Class Form83
         ' A denominator of 1 or -1 prints a whole number. A numerator of 1 before a letter is
         ' dropped, giving "x" rather than "1x".
         If Math.Abs(bunb) = 1 Then
-            If CDbl(bunmonga) = 1 Then
+            If CDbl(bunsi) = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(bunmonga, fnt, Brushes.Black, numw, 23)
-                    numwa = bunmonga.Length * 30
-                    bunmong = numw + numwa
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    bunmong = numw
+                    tugix = fugouhaba
                 End If
             Else
 
-                gb.DrawString(bunmonga, fnt, Brushes.Black, numw, 23)
-                numwa = bunmonga.Length * 30
-                bunmong = numw + numwa
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
 
         Else
             If buna = 0 Then
-                gb.DrawString("0", fnt, Brushes.Black, numw, 23)
-                bunmong = 30
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
+                tugix = 30
             Else
                 If buna = 0 Then
-                    gb.DrawString("0", fnt, Brushes.Black, numw, 23)
-                    bunmong = 30
+                    gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)
+                    tugix = 30
                 Else
                     ' The shorter of numerator and denominator is shifted by half the length
                     ' difference to centre it. For example, "3" over "12" is shifted 15 px.
-                    numwb = Math.Abs(numwas.Length - bunmonga.Length) * 30 / 2
+                    sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
 
-                    If bunmonga.Length <= numwas.Length Then
-                        gb.DrawString(numwas, fnt, Brushes.Black, 3 + numw, 45)
-                        gb.DrawString(bunmonga, fnt, Brushes.Black, 3 + numwb + numw, 0)
+                    If bunsi.Length <= bunbo.Length Then
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                        gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
                         ' The bar spans the longer part's width plus 13 px, and the returned x is
                         ' 4 px short of the bar's end.
-                        numwa = numwas.Length * 30 + 13
+                        bunhaba = bunbo.Length * 30 + 13
                     Else
-                        gb.DrawString(numwas, fnt, Brushes.Black, 3 + numw + numwb, 45)
-                        gb.DrawString(bunmonga, fnt, Brushes.Black, 3 + numw, 0)
-                        numwa = bunmonga.Length * 30 + 13
+                        gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                        gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                        bunhaba = bunsi.Length * 30 + 13
                     End If
-                    gb.DrawLine(bunpen, 5 + numw, 50, numw + numwa, 50)
-                    bunmong = numw + numwa - 4
+                    gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+                    tugix = fugouhaba + bunhaba - 4
                 End If
             End If
         End If
@@ -457,12 +457,12 @@ Public Class Form83
 
             ' The letter is drawn 8 px higher than the digits (y 15 against 23), the same offset
             ' the equations use.
-            gb.DrawString(moji, fnmoji, Brushes.Black, bunmong, 15)
-            bunmong = bunmong + moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)
+            tugix = tugix + moji.Length * 30 + 10
         End If
 
         ggb.DrawImage(mgbb, xx, yy)
-        Return bunmong
+        Return tugix
 
     End Function
 

@@ -1033,33 +1033,33 @@ Public Class Form91
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
 
 
-        Dim fus As Integer
-        Dim barax As Integer
-        Dim kosu As Integer
-        Dim ax As String = Math.Abs(buna).ToString
-        Dim ay As String = Math.Abs(bunb).ToString
-        Dim kote As Integer
+        Dim fugouhaba As Integer
+        Dim sabun As Integer
+        Dim bunhaba As Integer
+        Dim bunsi As String = Math.Abs(buna).ToString
+        Dim bunbo As String = Math.Abs(bunb).ToString
+        Dim fugou As Integer
         ' A zero numerator or denominator counts as negative here.
         If buna * bunb > 0 Then
             '分子と分母で符号があっているか
-            kote = 1
+            fugou = 1
         Else
-            kote = -1
+            fugou = -1
         End If
 
         ' fu = 0 draws no sign, fu = 1 draws only a minus, any other value draws "+" or "-".
         If fu = 0 Then
-            fus = 0
+            fugouhaba = 0
         Else
-            If kote = -1 Then
+            If fugou = -1 Then
                 gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                fus = 35
+                fugouhaba = 35
             Else
                 If fu = 1 Then
-                    fus = 0
+                    fugouhaba = 0
                 Else
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    fus = 35
+                    fugouhaba = 35
 
                 End If
             End If
@@ -1068,35 +1068,35 @@ Public Class Form91
         If Math.Abs(bunb) = 1 Then
             ' A coefficient of 1 in front of a letter is not drawn. bun("…", 3, 1, 0, "x") returns
             ' 70: 30 px for "3", then 40 px for "x".
-            If ax = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(ax, fnt, Brushes.Black, fus, 23)
-                    kosu = ax.Length * 30
-                    bun = fus + kosu
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                    bunhaba = bunsi.Length * 30
+                    bun = fugouhaba + bunhaba
                 Else
-                    bun = fus
+                    bun = fugouhaba
                 End If
             Else
-                gb.DrawString(ax, fnt, Brushes.Black, fus, 23)
-                kosu = ax.Length * 30
-                bun = fus + kosu
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)
+                bunhaba = bunsi.Length * 30
+                bun = fugouhaba + bunhaba
             End If
 
         Else
-            ' barax is half the width difference, used to centre the shorter part. Example: "7"
+            ' sabun is half the width difference, used to centre the shorter part. Example: "7"
             ' over "12" moves the 7 right by 15 px.
-            barax = Math.Abs(ay.Length - ax.Length) * 30 / 2
-            If ax.Length <= ay.Length Then
-                gb.DrawString(ay, fnt, Brushes.Black, 3 + fus, 45)
-                gb.DrawString(ax, fnt, Brushes.Black, 3 + barax + fus, 0)
-                kosu = ay.Length * 30 + 13
+            sabun = Math.Abs(bunbo.Length - bunsi.Length) * 30 / 2
+            If bunsi.Length <= bunbo.Length Then
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)
+                bunhaba = bunbo.Length * 30 + 13
             Else
-                gb.DrawString(ay, fnt, Brushes.Black, 3 + fus + barax, 45)
-                gb.DrawString(ax, fnt, Brushes.Black, 3 + fus, 0)
-                kosu = ax.Length * 30 + 13
+                gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)
+                gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)
+                bunhaba = bunsi.Length * 30 + 13
             End If
-            gb.DrawLine(bunpen, 5 + fus, 50, fus + kosu, 50)
-            bun = fus + kosu - 4
+            gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50)
+            bun = fugouhaba + bunhaba - 4
         End If
 
         If moji = "0" Then

@@ -119,78 +119,78 @@ Public Class Form93
     Function bun(ByVal xx As Integer, ByVal yy As Integer, ByVal buna As Integer, ByVal bunb As Integer, ByVal fu As Integer, ByVal moji As String) As Integer
         ' The tile is reused on every call, so it is wiped first.
         gb.FillRectangle(Brushes.White, 0, 0, 1000, 100)
-        Dim a, b, c, d, s1 As Integer
-        Dim m1, m2 As String
-        m1 = Math.Abs(buna).ToString  '分子の文字数
-        m2 = Math.Abs(bunb).ToString '分母の文字数
+        Dim fugouhaba, sabun, bunhaba, tugix, fugou As Integer
+        Dim bunsi, bunbo As String
+        bunsi = Math.Abs(buna).ToString  '分子の文字数
+        bunbo = Math.Abs(bunb).ToString '分母の文字数
         ' A zero numerator or denominator counts as positive.
         If buna * bunb >= 0 Then        'プラスマイナス計算
-            s1 = 1
+            fugou = 1
         Else
-            s1 = -1
+            fugou = -1
         End If
         If fu = 0 Then  '符号なし表記条件追加
-            a = 0
-        ElseIf s1 = -1 Then
+            fugouhaba = 0
+        ElseIf fugou = -1 Then
             gb.DrawString("-", fnt, Brushes.Black, 0, 23)    'プラスマイナスも計算で作るため元画像はタダシクナス用
-            a = 35
+            fugouhaba = 35
         ElseIf fu = 1 Then
-            a = 0
+            fugouhaba = 0
         Else
             gb.DrawString("+", fnt, Brushes.Black, 0, 23)    'プラスマイナスも計算で作るため元画像はタダシクナス用
-            a = 35
+            fugouhaba = 35
         End If
         ' A denominator of magnitude 1 is drawn as a whole number with no bar.
         If Math.Abs(bunb) = 1 Then  '分母が1のときpng分数を表示しない
-            ' m1 is a String compared with the number 1, so it is converted and the test holds
+            ' bunsi is a String compared with the number 1, so it is converted and the test holds
             ' when the numerator's magnitude is 1. With a letter the digit is dropped, giving "x"
             ' rather than "1x". With moji "0" the "1" is still drawn.
-            If m1 = 1 Then
+            If bunsi = 1 Then
                 If moji = "0" Then
-                    gb.DrawString(m1, fnt, Brushes.Black, a, 23)  '左辺は単純
-                    c = m1.Length * 30
-                    d = a + c
+                    gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)  '左辺は単純
+                    bunhaba = bunsi.Length * 30
+                    tugix = fugouhaba + bunhaba
                 Else
-                    d = a
+                    tugix = fugouhaba
                 End If
             Else
-                gb.DrawString(m1, fnt, Brushes.Black, a, 23)  '左辺は単純
-                c = m1.Length * 30
-                d = a + c
+                gb.DrawString(bunsi, fnt, Brushes.Black, fugouhaba, 23)  '左辺は単純
+                bunhaba = bunsi.Length * 30
+                tugix = fugouhaba + bunhaba
             End If
         Else
             ' A zero numerator is drawn as a lone "0" with no bar, and the returned width is a
             ' fixed 30.
             If buna = 0 Then    '分子が0のとき
-                gb.DrawString("0", fnt, Brushes.Black, a, 23)  '左辺は単純
-                d = 30
+                gb.DrawString("0", fnt, Brushes.Black, fugouhaba, 23)  '左辺は単純
+                tugix = 30
             Else
-                ' b is half the length difference in px and centres the shorter of numerator and
+                ' sabun is half the length difference in px and centres the shorter of numerator and
                 ' denominator. Example: 3 over 12 gives |(2-1)*30/2| = 15.
-                b = Math.Abs((m2.Length - m1.Length) * 30 / 2)
-                If m1.Length <= m2.Length Then      '短い側の中央
-                    gb.DrawString(m2, fnt, Brushes.Black, 3 + a, 45)  '分母
-                    gb.DrawString(m1, fnt, Brushes.Black, 3 + b + a, 0)  '分子
+                sabun = Math.Abs((bunbo.Length - bunsi.Length) * 30 / 2)
+                If bunsi.Length <= bunbo.Length Then      '短い側の中央
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba, 45)  '分母
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + sabun + fugouhaba, 0)  '分子
                     ' The bar length is 30 px per character of the longer part plus 13.
-                    c = m2.Length * 30 + 13
+                    bunhaba = bunbo.Length * 30 + 13
                 Else
-                    gb.DrawString(m2, fnt, Brushes.Black, 3 + a + b, 45)  '分母
-                    gb.DrawString(m1, fnt, Brushes.Black, 3 + a, 0)  '分子
-                    c = m1.Length * 30 + 13
+                    gb.DrawString(bunbo, fnt, Brushes.Black, 3 + fugouhaba + sabun, 45)  '分母
+                    gb.DrawString(bunsi, fnt, Brushes.Black, 3 + fugouhaba, 0)  '分子
+                    bunhaba = bunsi.Length * 30 + 13
                 End If
-                gb.DrawLine(bunpen, 5 + a, 50, a + c, 50) '分数線
-                d = a + c - 4
+                gb.DrawLine(bunpen, 5 + fugouhaba, 50, fugouhaba + bunhaba, 50) '分数線
+                tugix = fugouhaba + bunhaba - 4
             End If
         End If
         If moji = "0" Then      '文字
         Else
-            gb.DrawString(moji, fnmoji, Brushes.Black, d, 15)  '左辺は単純
-            d = d + moji.Length * 30 + 10
+            gb.DrawString(moji, fnmoji, Brushes.Black, tugix, 15)  '左辺は単純
+            tugix = tugix + moji.Length * 30 + 10
         End If
         ' This only adds to bunvas. Callers clear ggb beforehand and copy bunvas onto the canvas
         ' afterwards.
         ggb.DrawImage(mgbb, xx, yy)
-        bun = d
+        bun = tugix
     End Function
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Form16.Show()
