@@ -180,10 +180,10 @@ Public Class Form11
             m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             m2.DrawImage(me1, 0, 0, 420, 370)
             Dim pen1 As New Pen(Color.Black, 5)
-            Dim i As New Random
+            Dim rnd As New Random
             ' Values 0 to 3 give pattern 0 (40%), 4 to 5 give pattern 1 (20%), and 6, 7, 8 and 9
             ' give patterns 2 to 5 (10% each).
-            moncase = i.Next(0, 10)
+            moncase = rnd.Next(0, 10)
             Dim l As Integer
             ' Only moncases 2 to 5 accept a decimal answer; they set kota4 = 100 again below.
             kota4 = 0
@@ -191,10 +191,10 @@ Public Class Form11
                 Case 0 To 3 'ax+b=c
                     moncase = 0
                     ' Next(0, 4) < 2 is a 2-in-4 chance, so both signs are equally likely.
-                    If i.Next(0, 4) < 2 Then
-                        ba1 = i.Next(1, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        ba1 = rnd.Next(1, 10)
                     Else
-                        ba1 = i.Next(1, 10) * -1
+                        ba1 = rnd.Next(1, 10) * -1
                     End If
                     If ba1 > 0 Then
                         b1 = "+" & ba1.ToString
@@ -202,10 +202,10 @@ Public Class Form11
                         b1 = ba1.ToString
                     End If
 
-                    If i.Next(0, 4) < 2 Then
-                        da1 = i.Next(1, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        da1 = rnd.Next(1, 10)
                     Else
-                        da1 = i.Next(1, 10) * -1
+                        da1 = rnd.Next(1, 10) * -1
                     End If
                     ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
                     sdis1 = 100
@@ -221,16 +221,16 @@ Public Class Form11
                     kota3 = 1
                 Case 4 To 5 'ax=b
                     moncase = 1
-                    If i.Next(0, 4) < 2 Then
-                        fa1 = i.Next(2, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        fa1 = rnd.Next(2, 10)
                     Else
-                        fa1 = i.Next(2, 10) * -1
+                        fa1 = rnd.Next(2, 10) * -1
                     End If
-                    If i.Next(0, 4) < 2 Then
+                    If rnd.Next(0, 4) < 2 Then
                         ' A zero answer can only come from the positive branch.
-                        kota1 = i.Next(0, 10)
+                        kota1 = rnd.Next(0, 10)
                     Else
-                        kota1 = i.Next(1, 10) * -1
+                        kota1 = rnd.Next(1, 10) * -1
                     End If
                     f1 = fa1.ToString
                     ' The answer is chosen first so the right side is always a multiple of the
@@ -246,15 +246,15 @@ Public Class Form11
                     m2.DrawImage(bunvas, 0, 5, 400, 250)
                 Case 6 'ax=b
                     moncase = 2
-                    If i.Next(0, 4) < 2 Then
-                        fa1 = i.Next(2, 20)
+                    If rnd.Next(0, 4) < 2 Then
+                        fa1 = rnd.Next(2, 20)
                     Else
-                        fa1 = i.Next(2, 20) * -1
+                        fa1 = rnd.Next(2, 20) * -1
                     End If
-                    If i.Next(0, 4) < 2 Then
-                        da1 = i.Next(2, 20)
+                    If rnd.Next(0, 4) < 2 Then
+                        da1 = rnd.Next(2, 20)
                     Else
-                        da1 = i.Next(2, 20) * -1
+                        da1 = rnd.Next(2, 20) * -1
                     End If
                     f1 = fa1.ToString
                     yaku = 1
@@ -299,21 +299,21 @@ Public Class Form11
 
                 Case 7 'ax=b
                     moncase = 3
-                    If i.Next(0, 4) < 2 Then
-                        fa1 = i.Next(2, 50)
+                    If rnd.Next(0, 4) < 2 Then
+                        fa1 = rnd.Next(2, 50)
                     Else
-                        fa1 = i.Next(2, 50) * -1
+                        fa1 = rnd.Next(2, 50) * -1
                     End If
                     ' After this, |fa1| is never a multiple of 10, so fa1/10 always shows one
                     ' decimal digit.
                     If Math.Abs(fa1) Mod 10 = 0 Then
-                        fa1 = i.Next(2, 10)
+                        fa1 = rnd.Next(2, 10)
                     End If
-                    If i.Next(0, 4) < 2 Then
+                    If rnd.Next(0, 4) < 2 Then
                         ' Always even, with a size from 4 to 98.
-                        da1 = i.Next(2, 50) * 2
+                        da1 = rnd.Next(2, 50) * 2
                     Else
-                        da1 = i.Next(2, 50) * -2
+                        da1 = rnd.Next(2, 50) * -2
                     End If
                     yaku = 1
                     ' |fa1| < 50 and |da1| <= 98, so a bound of 100 still finds the greatest
@@ -354,12 +354,12 @@ Public Class Form11
                     m2.DrawImage(bunvas, 0, 5, 400, 250)
                 Case 8 'a/bx=c
                     moncase = 4
-                    If i.Next(0, 4) < 2 Then
-                        fa1u = i.Next(1, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        fa1u = rnd.Next(1, 10)
                     Else
-                        fa1u = i.Next(1, 10) * -1
+                        fa1u = rnd.Next(1, 10) * -1
                     End If
-                    fa1s = i.Next(2, 10)
+                    fa1s = rnd.Next(2, 10)
                     ' Stops the coefficient from being 1 or -1. fa1s can become 10, which the
                     ' reduction loop up to 10 still covers.
                     If Math.Abs(fa1u) = fa1s Then
@@ -375,10 +375,10 @@ Public Class Form11
                     ' a plain 2x.
                     fa1u = fa1u / yaku
                     fa1s = fa1s / yaku
-                    If i.Next(0, 4) < 2 Then
-                        da1 = i.Next(0, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        da1 = rnd.Next(0, 10)
                     Else
-                        da1 = i.Next(1, 10) * -1
+                        da1 = rnd.Next(1, 10) * -1
                     End If
                     ' x = da1 * fa1s / fa1u. For -3/4 x = 6 this gives 24/-3, which reduces and is
                     ' sign-flipped to kota1 = -8, kota3 = 1.
@@ -413,12 +413,12 @@ Public Class Form11
 
                 Case 9 'a/bx=c/d 
                     moncase = 5
-                    If i.Next(0, 4) < 2 Then
-                        fa1u = i.Next(1, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        fa1u = rnd.Next(1, 10)
                     Else
-                        fa1u = i.Next(1, 10) * -1
+                        fa1u = rnd.Next(1, 10) * -1
                     End If
-                    fa1s = i.Next(2, 10)
+                    fa1s = rnd.Next(2, 10)
                     If Math.Abs(fa1u) = fa1s Then
                         fa1s = fa1s + 1
                     End If
@@ -430,12 +430,12 @@ Public Class Form11
                     Next
                     fa1u = fa1u / yaku
                     fa1s = fa1s / yaku
-                    If i.Next(0, 4) < 2 Then
-                        da1u = i.Next(1, 10)
+                    If rnd.Next(0, 4) < 2 Then
+                        da1u = rnd.Next(1, 10)
                     Else
-                        da1u = i.Next(1, 10) * -1
+                        da1u = rnd.Next(1, 10) * -1
                     End If
-                    da1s = i.Next(2, 10)
+                    da1s = rnd.Next(2, 10)
                     If Math.Abs(da1u) = da1s Then
                         da1s = da1s + 1
                     End If

@@ -207,8 +207,8 @@ Public Class Form71
         Dim fnmojib As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
         PictureBox1.Image = mgaa
         Dim bbb As New Bitmap(PictureBox1.Image)
-        Dim test As New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim bbca As Graphics = Graphics.FromImage(test)
+        Dim mondai As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim bbca As Graphics = Graphics.FromImage(mondai)
         bbca.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         bbca.DrawImage(bbb, 0, 0, 420, 370)
         Dim bunpen As New Pen(Color.Black, 5)
@@ -518,7 +518,7 @@ Public Class Form71
         ' Scaling bunvas to 400 px wide keeps the problem left of x 420. kurikaito paints the
         ' answer and its right or wrong colour from there.
         bbca.DrawImage(bunvas, 0, 5, 400, 250)
-        PictureBox1.Image = test
+        PictureBox1.Image = mondai
         mgaa.Dispose()
         fnt.Dispose()
         fnmojib.Dispose()
