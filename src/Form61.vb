@@ -788,7 +788,7 @@ Public Class Form61
 
         ' Success rate in percent, using floating division. For example, 2 correct out of 3 shows
         ' 66.666...
-        Label10.Text = (CInt(Integer.Parse(Label8.Text) * 100) / CInt(Integer.Parse(Label6.Text))).ToString()
+        Label10.Text = (Integer.Parse(Label8.Text) * 100 / Integer.Parse(Label6.Text)).ToString()
         gkt.DrawString("x", fnmoji, Brushes.Black, 440, 19)
         gkt.DrawString("=", fnt, Brushes.Black, 470, 28)
         If uekai = 3 Then
