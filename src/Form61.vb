@@ -440,9 +440,9 @@ Public Class Form61
                         If ba1 > 0 Then
                             ggb.DrawString("+" & (ba1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
                             If ba1 Mod mt = 0 Then
-                                sdis2 = ("+" & (ba1 / mt)).ToString().Length * 30
+                                sdis2 = ("+" & (ba1 / mt)).Length * 30
                             Else
-                                sdis2 = ("+" & (ba1 / mt)).ToString().Length * 30 - 20
+                                sdis2 = ("+" & (ba1 / mt)).Length * 30 - 20
                             End If
 
                         Else
