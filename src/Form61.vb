@@ -647,9 +647,8 @@ Public Class Form61
 
 
         Dim mg As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim mgg As Bitmap = canvasall
 
-        Dim g As Graphics = Graphics.FromImage(mgg)
+        Dim g As Graphics = Graphics.FromImage(canvasall)
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
         ' Form62 usually shows canvasall itself, so the sheet is redrawn onto itself from a
         ' separate copy.
@@ -681,10 +680,9 @@ Public Class Form61
         End If
         monsux = Ceiling(monsu / 10)
         Dim mg As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim mgg As Bitmap = canvasall
 
 
-        Dim g As Graphics = Graphics.FromImage(mgg)
+        Dim g As Graphics = Graphics.FromImage(canvasall)
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
 
         If Form62.PictureBox1.Image Is Nothing Then
