@@ -552,20 +552,20 @@ Public Class Form91
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim f1 As New Bitmap(PictureBox1.Image)
-        Dim f2 As Graphics = Graphics.FromImage(canvasall)
-        f2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The sheet Form92 shows is drawn back onto canvasall first, so earlier slots are kept.
         If Form92.PictureBox1.Image IsNot Nothing Then
-            Dim f3 As New Bitmap(Form92.PictureBox1.Image)
-            f2.DrawImage(f3, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
-            f3.Dispose()
+            Dim me2 As New Bitmap(Form92.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
+            me2.Dispose()
         End If
 
         ' Each slot is 240 by 60 px, and the thumbnail is 200 by 55 px.
-        f2.DrawImage(f1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        f2.Dispose()
-        f1.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form92.PictureBox1.Image = canvasall
 
     End Sub
@@ -584,19 +584,19 @@ Public Class Form91
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim f1 As New Bitmap(PictureBox1.Image)
-        Dim f2 As Graphics = Graphics.FromImage(canvasall)
-        f2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form92.PictureBox1.Image IsNot Nothing Then
-            Dim f3 As New Bitmap(Form92.PictureBox1.Image)
-            f2.DrawImage(f3, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
-            f3.Dispose()
+            Dim me2 As New Bitmap(Form92.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form92.PictureBox1.Width, Form92.PictureBox1.Height)
+            me2.Dispose()
         End If
 
 
-        f2.DrawImage(f1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        f2.Dispose()
-        f1.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form92.PictureBox1.Image = canvasall
         monsu = monsu + 1
 
@@ -609,8 +609,8 @@ Public Class Form91
     Sub kurikaito()
         Button2.Hide()
         Button1.Show()
-        Dim b1 As New Bitmap(PictureBox1.Image)
-        Dim b2 As Graphics = Graphics.FromImage(b1)
+        Dim me3 As New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
         Dim pen2 As New Pen(Color.Black, 5)
         Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
         Dim fnm As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
@@ -625,12 +625,12 @@ Public Class Form91
             ' The fraction must match the reduced answer exactly. 30/4 is wrong where 15/2 is
             ' expected, and a denominator of 1 is never accepted. "+" and no sign count the same.
             If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And TextBox6.Text <> 1 Then
-                b2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                b2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 Call kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -650,13 +650,13 @@ Public Class Form91
             ' The text is converted to a number before comparing, so "12" and "12.0" both match
             ' 12.
             If TextBox5.Text = kota1 And kota3 = 1 Then
-                b2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
                 If TextBox5.Text = 0 And kota1 = 0 Then
-                    b2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     Call kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
@@ -664,12 +664,12 @@ Public Class Form91
                     ' A decimal is accepted only when its value equals syod / syof as a Double.
                     ' Example: 7.5 for 15/2.
                     If TextBox5.Text = syod / syof And kota4 = 100 Then
-                        b2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                         Call kaitogosei()
                         Button1.Focus()
                         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                     Else
-                        b2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         Call kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                         If CheckBox1.Checked = True Then
@@ -686,10 +686,10 @@ Public Class Form91
         ' Percent of shown questions answered correctly, not rounded. Example: 2 of 3 shows
         ' 66.666…
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / (Integer.Parse(Label6.Text))).ToString
-        b2.DrawString("x", fnm, Brushes.Black, 420 + 20, 19)
-        b2.DrawString("=", fnt, Brushes.Black, 420 + 50, 19 + 9)
+        g2.DrawString("x", fnm, Brushes.Black, 420 + 20, 19)
+        g2.DrawString("=", fnt, Brushes.Black, 420 + 50, 19 + 9)
         If uekai = 3 Then
-            b2.DrawString(TextBox5.Text, fnt, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 420 + 80, 19 + 9)
         End If
 
         ' The fraction bar is 27 px per character of the longer part. The shorter part is centred:
@@ -698,13 +698,13 @@ Public Class Form91
 
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            b2.DrawLine(pen2, 515, 54, 420 + 85 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawLine(pen2, 515, 54, 420 + 85 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fl - fs)) / 2, 50)
             Else
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fs - fl)) / 2, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82, 50)
             End If
         End If
 
@@ -713,36 +713,36 @@ Public Class Form91
         If uekai = 2 And fukai = 2 Then
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            b2.DrawString("-", fnt, Brushes.Black, 420 + 80, 19 + 9)
-            b2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawString("-", fnt, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
             Else
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
             End If
         End If
 
         If uekai = 2 And fukai = 3 Then
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            b2.DrawString("+", fnt, Brushes.Black, 420 + 80, 19 + 9)
-            b2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawString("+", fnt, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
             Else
-                b2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
-                b2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
             End If
         End If
 
-        b2.Dispose()
+        g2.Dispose()
         pen2.Dispose()
         fnt.Dispose()
         fnm.Dispose()
-        PictureBox1.Image = b1
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' reportmondai advances monsu, so kurikaito must run only once per question. Button2 is
         ' hidden above for this reason.
