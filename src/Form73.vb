@@ -328,29 +328,29 @@ Public Class Form73
     ''' (itix, itiy) and returns the width used.
     ''' </summary>
     Function bunsiki(itix As Integer, itiy As Integer, usn As String, ssn As String, fu As Integer) As Integer
-        Dim yotei As Integer
-        Dim yo1 As Integer
-        Dim yo2 As Integer
-        Dim furiti As Integer
-        Dim yo3 As Integer
-        Dim usn1 As String
-        Dim usna As String = ""
-        Dim usnb As String = ""
-        ' usn1 is the longer of numerator and denominator. Every width below is taken from it at
+        Dim sabun As Integer
+        Dim xiti As Integer
+        Dim kakkoiti As Integer
+        Dim xmaehaba As Integer
+        Dim fugouhaba As Integer
+        Dim nagaihou As String
+        Dim usn1 As String = ""
+        Dim usn2 As String = ""
+        ' nagaihou is the longer of numerator and denominator. Every width below is taken from it at
         ' 27 px per character.
         If usn.Length > ssn.Length Then
-            usn1 = usn
+            nagaihou = usn
         Else
-            usn1 = ssn
+            nagaihou = ssn
         End If
         ' A "(" in the numerator moves x 15 px left and shortens the bar.
-        yo2 = usn.IndexOf("(")                                  'なんかカッコが入っている
-        yo1 = usn.IndexOf("x")
-        If yo1 < 0 Then
-            usna = usn
+        kakkoiti = usn.IndexOf("(")                                  'なんかカッコが入っている
+        xiti = usn.IndexOf("x")
+        If xiti < 0 Then
+            usn1 = usn
         Else
-            usna = usn.Substring(0, yo1)
-            usnb = usn.Substring(yo1 + 1)
+            usn1 = usn.Substring(0, xiti)
+            usn2 = usn.Substring(xiti + 1)
         End If
         ' When both strings are empty, nothing is drawn and the width returned is 0.
         If ssn = "" And usn = "" Then
@@ -361,85 +361,85 @@ Public Class Form73
             gb.FillRectangle(Brushes.White, 0, 0, 350, 160)
             ' A sign takes 40 px here, against 35 in bun.
             If fu = 0 Then
-                yo3 = 0
+                fugouhaba = 0
             Else
                 If fu > 0 Then
                     gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-                    yo3 = 40
+                    fugouhaba = 40
 
                 Else
                     gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-                    yo3 = 40
+                    fugouhaba = 40
                 End If
             End If
 
             ' With denominator "1", the numerator is drawn as a plain term with no bar, 10 px
             ' further left.
             If ssn = "1" Then                                           '文字だけ
-                If yo1 < 0 Then                                         'xで割っていない
-                    yo3 = yo3 - 10
-                    gb.DrawString(usn, fnt, Brushes.Black, yo3, 23)
+                If xiti < 0 Then                                         'xで割っていない
+                    fugouhaba = fugouhaba - 10
+                    gb.DrawString(usn, fnt, Brushes.Black, fugouhaba, 23)
                     ggb.DrawImage(mgbb, itix, itiy)
-                    bunsiki = 27 * usn1.Length + 10 + yo3 - 8
+                    bunsiki = 27 * nagaihou.Length + 10 + fugouhaba - 8
                 Else            'xで割っている
-                    yo3 = yo3 - 10
-                    furiti = usna.Length * 30
-                    If yo2 >= 0 Then
-                        furiti = furiti - 15
+                    fugouhaba = fugouhaba - 10
+                    xmaehaba = usn1.Length * 30
+                    If kakkoiti >= 0 Then
+                        xmaehaba = xmaehaba - 15
                     End If
-                    gb.DrawString(usna, fnt, Brushes.Black, yo3, 23)
-                    gb.DrawString("x", fnmoji, Brushes.Black, furiti + yo3, 15)
-                    gb.DrawString(usnb, fnt, Brushes.Black, furiti + 30 + yo3, 23)
+                    gb.DrawString(usn1, fnt, Brushes.Black, fugouhaba, 23)
+                    gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + fugouhaba, 15)
+                    gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + 30 + fugouhaba, 23)
                     ggb.DrawImage(mgbb, itix, itiy)
-                    bunsiki = 27 * usn1.Length + 10 + yo3
+                    bunsiki = 27 * nagaihou.Length + 10 + fugouhaba
                 End If
             Else
 
-                If yo1 < 0 Then                                         'xで割っていない
+                If xiti < 0 Then                                         'xで割っていない
 
-                    gb.DrawLine(bunpen, yo3, 51, 27 * usn1.Length + 19 + yo3, 51)         '1回で書く
+                    gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + 19 + fugouhaba, 51)         '1回で書く
                     ' The Double result becomes an Integer with round-half-to-even: a length
                     ' difference of 1 gives 13.5 → 14, and a difference of 3 gives 40.5 → 40.
-                    yotei = Math.Abs(usn.Length - ssn.Length) * 27 / 2
+                    sabun = Math.Abs(usn.Length - ssn.Length) * 27 / 2
                     If usn.Length > ssn.Length Then
-                        gb.DrawString(usna, fnt, Brushes.Black, 1 + yo3, 0)
-                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + yo3 + yotei, 48)
+                        gb.DrawString(usn1, fnt, Brushes.Black, 1 + fugouhaba, 0)
+                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba + sabun, 48)
                     Else
-                        gb.DrawString(usna, fnt, Brushes.Black, 1 + yo3 + yotei, 0)
-                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + yo3, 48)
+                        gb.DrawString(usn1, fnt, Brushes.Black, 1 + fugouhaba + sabun, 0)
+                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba, 48)
                     End If
                     ggb.DrawImage(mgbb, itix, itiy)
-                    bunsiki = 15 + (27 * usn1.Length) + yo3
+                    bunsiki = 15 + (27 * nagaihou.Length) + fugouhaba
 
                 Else
-                    If yo2 >= 0 Then
-                        gb.DrawLine(bunpen, yo3, 51, 27 * usn1.Length + yo3 - 1, 51)         '1回で書く
+                    If kakkoiti >= 0 Then
+                        gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + fugouhaba - 1, 51)         '1回で書く
                     Else
-                        gb.DrawLine(bunpen, yo3, 51, 27 * usn1.Length + yo3 + 19, 51)
+                        gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + fugouhaba + 19, 51)
                     End If
 
 
-                    yotei = Math.Abs(usn.Length - ssn.Length) * 27 / 2
+                    sabun = Math.Abs(usn.Length - ssn.Length) * 27 / 2
 
-                    furiti = usna.Length * 30
-                    bunsiki = 15 + 27 * usn1.Length + yo3      'これ一文の長さ
-                    If yo2 >= 0 Then
-                        furiti = furiti - 15
-                        bunsiki = 27 * usn1.Length - 5 + yo3
+                    xmaehaba = usn1.Length * 30
+                    bunsiki = 15 + 27 * nagaihou.Length + fugouhaba      'これ一文の長さ
+                    If kakkoiti >= 0 Then
+                        xmaehaba = xmaehaba - 15
+                        bunsiki = 27 * nagaihou.Length - 5 + fugouhaba
                     End If
 
                     If usn.Length > ssn.Length Then
-                        gb.DrawString(usna, fnt, Brushes.Black, yo3, 0)
+                        gb.DrawString(usn1, fnt, Brushes.Black, fugouhaba, 0)
                         ' The numerator sits at y 0, so x goes at -8, keeping the same 8 px rise
                         ' the whole-line rows use (23 against 15).
-                        gb.DrawString("x", fnmoji, Brushes.Black, furiti + yo3, -8)
-                        gb.DrawString(usnb, fnt, Brushes.Black, furiti + yo3 + 30, 0)
-                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + yo3 + yotei, 48)
+                        gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + fugouhaba, -8)
+                        gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + fugouhaba + 30, 0)
+                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba + sabun, 48)
                     Else
-                        gb.DrawString(usna, fnt, Brushes.Black, yo3 + yotei, 0)
-                        gb.DrawString("x", fnmoji, Brushes.Black, furiti + yotei + yo3, -8)
-                        gb.DrawString(usnb, fnt, Brushes.Black, furiti + 30 + yotei + yo3, 0)
-                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + yo3, 48)
+                        gb.DrawString(usn1, fnt, Brushes.Black, fugouhaba + sabun, 0)
+                        gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + sabun + fugouhaba, -8)
+                        gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + 30 + sabun + fugouhaba, 0)
+                        gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba, 48)
                     End If
                     ggb.DrawImage(mgbb, itix, itiy)
                 End If

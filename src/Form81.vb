@@ -1370,25 +1370,25 @@ Public Class Form81
   Function bunsiki(itix As Integer, itiy As Integer, usn As String, ssn As String, fu As Integer) As Integer
     Dim usn1 As String = ""
     Dim usn2 As String = ""
-    Dim xlen As Integer
+    Dim tugix As Integer
     Dim ylen As Integer
-    Dim xnokakko As Integer
-    Dim xnokotisu As Integer
-    Dim ssnw As String
+    Dim kakkoiti As Integer
+    Dim xiti As Integer
+    Dim nagaihou As String
 
     If usn.Length > ssn.Length Then
-      ssnw = usn
+      nagaihou = usn
     Else
-      ssnw = ssn
+      nagaihou = ssn
     End If
 
-    xnokakko = usn.IndexOf("(")
-    xnokotisu = usn.IndexOf("x")
-    If xnokotisu < 0 Then
+    kakkoiti = usn.IndexOf("(")
+    xiti = usn.IndexOf("x")
+    If xiti < 0 Then
       usn1 = usn
     Else
-      usn1 = usn.Substring(0, xnokotisu)
-      usn2 = usn.Substring(xnokotisu + 1)
+      usn1 = usn.Substring(0, xiti)
+      usn2 = usn.Substring(xiti + 1)
     End If
 
     If ssn = "" And usn = "" Then
@@ -1396,87 +1396,87 @@ Public Class Form81
     End If
     gb.FillRectangle(Brushes.White, 0, 0, 350, 160)
 
-    Dim px As Integer
+    Dim fugouhaba As Integer
     If fu = 0 Then
-      px = 0
+      fugouhaba = 0
     Else
       If fu > 0 Then
         gb.DrawString("+", fnt, Brushes.Black, 0, 23)
-        px = 40
+        fugouhaba = 40
       Else
         gb.DrawString("-", fnt, Brushes.Black, 0, 23)
-        px = 40
+        fugouhaba = 40
       End If
 
     End If
 
     ' A denominator of "1" draws on one line, 10 px further left.
     If ssn = "1" Then
-      If xnokotisu < 0 Then
-        px -= 10
-        gb.DrawString(usn, fnt, Brushes.Black, px, 23)
+      If xiti < 0 Then
+        fugouhaba -= 10
+        gb.DrawString(usn, fnt, Brushes.Black, fugouhaba, 23)
         ggb.DrawImage(mgbb, itix, itiy)
-        xlen = 27 * ssnw.Length + 10 + px - 8
+        tugix = 27 * nagaihou.Length + 10 + fugouhaba - 8
       Else
-        px -= 10
-        Dim xks1 As Integer = usn1.Length * 30
+        fugouhaba -= 10
+        Dim xmaehaba As Integer = usn1.Length * 30
         ' After a bracket, the x is pulled 15 px left.
-        If xnokakko >= 0 Then
-          xks1 -= 15
+        If kakkoiti >= 0 Then
+          xmaehaba -= 15
         End If
-        gb.DrawString(usn1, fnt, Brushes.Black, px, 23)
-        gb.DrawString("x", fnmoji, Brushes.Black, xks1 + px, 15)
-        gb.DrawString(usn2, fnt, Brushes.Black, xks1 + 30 + px, 23)
+        gb.DrawString(usn1, fnt, Brushes.Black, fugouhaba, 23)
+        gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + fugouhaba, 15)
+        gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + 30 + fugouhaba, 23)
         ggb.DrawImage(mgbb, itix, itiy)
-        xlen = 27 * ssnw.Length + 10 + px
+        tugix = 27 * nagaihou.Length + 10 + fugouhaba
       End If
 
     Else
-      If xnokotisu < 0 Then
+      If xiti < 0 Then
 
-        gb.DrawLine(bunpen, px, 51, 27 * ssnw.Length + 19 + px, 51)
-        Dim uxsa As Integer = (Math.Abs(usn.Length - ssn.Length) * 27) / 2
+        gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + 19 + fugouhaba, 51)
+        Dim sabun As Integer = (Math.Abs(usn.Length - ssn.Length) * 27) / 2
 
 
         If usn.Length > ssn.Length Then
-          gb.DrawString(usn1, fnt, Brushes.Black, 1 + px, 0)
-          gb.DrawString(ssn, fnt, Brushes.Black, 1 + px + uxsa, 48)
+          gb.DrawString(usn1, fnt, Brushes.Black, 1 + fugouhaba, 0)
+          gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba + sabun, 48)
         Else
-          gb.DrawString(usn1, fnt, Brushes.Black, 1 + px + uxsa, 0)
-          gb.DrawString(ssn, fnt, Brushes.Black, 1 + px, 48)
+          gb.DrawString(usn1, fnt, Brushes.Black, 1 + fugouhaba + sabun, 0)
+          gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba, 48)
         End If
         ggb.DrawImage(mgbb, itix, itiy)
 
-        xlen = 15 + 27 * ssnw.Length + px
+        tugix = 15 + 27 * nagaihou.Length + fugouhaba
       Else
-        If xnokakko >= 0 Then
-          gb.DrawLine(bunpen, px, 51, 27 * ssnw.Length + px - 1, 51)
+        If kakkoiti >= 0 Then
+          gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + fugouhaba - 1, 51)
         Else
-          gb.DrawLine(bunpen, px, 51, 27 * ssnw.Length + px + 19, 51)
+          gb.DrawLine(bunpen, fugouhaba, 51, 27 * nagaihou.Length + fugouhaba + 19, 51)
         End If
-        Dim uxsa As Integer = (Math.Abs(usn.Length - ssn.Length) * 27) / 2
-        Dim xks1 As Integer = usn1.Length * 30
-        xlen = 15 + 27 * ssnw.Length + px
-        If xnokakko >= 0 Then
-          xks1 -= 15
-          xlen = 27 * ssnw.Length - 5 + px
+        Dim sabun As Integer = (Math.Abs(usn.Length - ssn.Length) * 27) / 2
+        Dim xmaehaba As Integer = usn1.Length * 30
+        tugix = 15 + 27 * nagaihou.Length + fugouhaba
+        If kakkoiti >= 0 Then
+          xmaehaba -= 15
+          tugix = 27 * nagaihou.Length - 5 + fugouhaba
         End If
         If usn.Length > ssn.Length Then
-          gb.DrawString(usn1, fnt, Brushes.Black, px, 0)
-          gb.DrawString("x", fnmoji, Brushes.Black, xks1 + px, -8)
-          gb.DrawString(usn2, fnt, Brushes.Black, xks1 + px + 30, 0)
-          gb.DrawString(ssn, fnt, Brushes.Black, 1 + px + uxsa, 48)
+          gb.DrawString(usn1, fnt, Brushes.Black, fugouhaba, 0)
+          gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + fugouhaba, -8)
+          gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + fugouhaba + 30, 0)
+          gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba + sabun, 48)
         Else
-          gb.DrawString(usn1, fnt, Brushes.Black, uxsa + px, 0)
-          gb.DrawString("x", fnmoji, Brushes.Black, xks1 + uxsa + px, -8)
-          gb.DrawString(usn2, fnt, Brushes.Black, xks1 + 30 + uxsa + px, 0)
-          gb.DrawString(ssn, fnt, Brushes.Black, 1 + px, 48)
+          gb.DrawString(usn1, fnt, Brushes.Black, sabun + fugouhaba, 0)
+          gb.DrawString("x", fnmoji, Brushes.Black, xmaehaba + sabun + fugouhaba, -8)
+          gb.DrawString(usn2, fnt, Brushes.Black, xmaehaba + 30 + sabun + fugouhaba, 0)
+          gb.DrawString(ssn, fnt, Brushes.Black, 1 + fugouhaba, 48)
         End If
         ggb.DrawImage(mgbb, itix, itiy)
       End If
     End If
 
-    Return xlen
+    Return tugix
 
 
   End Function
