@@ -418,53 +418,53 @@ Public Class Form21
     End Sub
 
     Public Sub kaitomae()
-        Dim mgbb As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gb As Graphics = Graphics.FromImage(mgbb)
-        Dim fnt As Font = New Font("Arial", 20)
-        gb.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        gb.DrawString("答えを入れ", fnt, Brushes.SlateGray, 13, 25)
-        gb.DrawString("解答クリック", fnt, Brushes.DimGray, 10, 65)
-        gb.Dispose()
-        fnt.Dispose()
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
 
 
-        PictureBox3.Image = mgbb
+        PictureBox3.Image = mgc
     End Sub
     Public Sub kaitogosei()
-        Dim mgbb As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gb As Graphics = Graphics.FromImage(mgbb)
-        Dim fnt As Font = New Font("Arial", 40, FontStyle.Bold)
-        gb.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        gb.DrawString("正解", fnt, Brushes.Violet, 16, 36)
-        gb.Dispose()
-        fnt.Dispose()
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 40, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mgbb
+        PictureBox3.Image = mgc
     End Sub
 
     Public Sub kaitogomati()
-        Dim mgbb As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gb As Graphics = Graphics.FromImage(mgbb)
-        Dim fnt As Font = New Font("Arial", 30)
-        gb.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        gb.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        gb.DrawString("間違い", fnt, Brushes.Gray, 16, 39)
-        gb.Dispose()
-        fnt.Dispose()
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 30)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mgbb
+        PictureBox3.Image = mgc
     End Sub
     Public Sub tokikata()
-        Dim mgbb As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gb As Graphics = Graphics.FromImage(mgbb)
-        Dim fnt As Font = New Font("Arial", 20)
-        gb.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        gb.DrawString("次の問題を", fnt, Brushes.SlateGray, 13, 25)
-        gb.DrawString("　クリック", fnt, Brushes.DimGray, 20, 65)
-        gb.Dispose()
-        fnt.Dispose()
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mgbb
+        PictureBox3.Image = mgc
     End Sub
     Public Sub monde()
         If kirokuhyouji = True Then

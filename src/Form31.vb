@@ -373,53 +373,53 @@ mondai123454321:
     End Sub
 
     Public Sub kaitomae()
-        Dim bang As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggg As Graphics = Graphics.FromImage(bang)
-        Dim fnt1 As New Font("Arial", 20)
-        ggg.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        ggg.DrawString("答えを入れ", fnt1, Brushes.SlateGray, 13, 25)
-        ggg.DrawString("解答クリック", fnt1, Brushes.DimGray, 10, 65)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
 
-        ggg.Dispose()
-        fnt1.Dispose()
-        PictureBox3.Image = bang
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub kaitogosei()
 
-        Dim bang As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggg As Graphics = Graphics.FromImage(bang)
-        Dim fnt1 As New Font("Arial", 40, FontStyle.Bold)
-        ggg.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        ggg.DrawString("正解", fnt1, Brushes.Violet, 16, 36)
-        ggg.Dispose()
-        fnt1.Dispose()
-        PictureBox3.Image = bang
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 40, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub kaitogomati()
 
-        Dim bang As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggg As Graphics = Graphics.FromImage(bang)
-        Dim fnt1 As New Font("Arial", 30)
-        ggg.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        ggg.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        ggg.DrawString("間違い", fnt1, Brushes.Gray, 16, 39)
-        ggg.Dispose()
-        fnt1.Dispose()
-        PictureBox3.Image = bang
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 30)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
 
     End Sub
 
 
     Public Sub tokikata()
-        Dim bang As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggg As Graphics = Graphics.FromImage(bang)
-        Dim fnt1 As New Font("Arial", 20)
-        ggg.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        ggg.DrawString("次の問題を", fnt1, Brushes.SlateGray, 13, 25)
-        ggg.DrawString("　クリック", fnt1, Brushes.DimGray, 20, 65)
-        ggg.Dispose()
-        fnt1.Dispose()
-        PictureBox3.Image = bang
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub monde()
         If kirokuhyouji = True Then

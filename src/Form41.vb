@@ -383,47 +383,47 @@ Public Class Form41
         End If
     End Sub
     Sub kaitomae()
-        Dim bitp As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gp As Graphics = Graphics.FromImage(bitp)
-        Dim fnt As Font = New Font("Arial", 20)
-        gp.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        gp.DrawString("答えを入れ", fnt, Brushes.SlateGray, 13, 25)
-        gp.DrawString("解答クリック", fnt, Brushes.DimGray, 10, 65)
-        gp.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bitp
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Sub kaitogosei()
-        Dim bitp As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gp As Graphics = Graphics.FromImage(bitp)
-        Dim fnt As Font = New Font("Arial", 40, FontStyle.Bold)
-        gp.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        gp.DrawString("正解", fnt, Brushes.Violet, 16, 36)
-        gp.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bitp
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 40, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Sub kaitogomati()
-        Dim bitp As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gp As Graphics = Graphics.FromImage(bitp)
-        Dim fnt As Font = New Font("Arial", 30)
-        gp.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        gp.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        gp.DrawString("間違い", fnt, Brushes.Gray, 16, 39)
-        gp.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bitp
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 30)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Sub tokikata()
-        Dim bitp As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gp As Graphics = Graphics.FromImage(bitp)
-        Dim fnt As Font = New Font("Arial", 20)
-        gp.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        gp.DrawString("次の問題を", fnt, Brushes.SlateGray, 13, 25)
-        gp.DrawString("　クリック", fnt, Brushes.DimGray, 20, 65)
-        gp.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bitp
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Sub monde()
         If kirokuhyouji = True Then

@@ -651,65 +651,65 @@ Public Class Form51
 
     Public Sub kaitomae()
 
-        Dim mga As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(mga)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
 
-        Dim fnt As New Font("Arial", 20)
-        g.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        g.DrawString("答えを入れ", fnt, Brushes.SlateGray, 13, 25)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
 
-        g.DrawString("解答クリック", fnt, Brushes.DimGray, 10, 65)
-        g.Dispose()
-        fnt.Dispose()
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mga
+        PictureBox3.Image = mgc
     End Sub
 
     Public Sub kaitogosei()
 
-        Dim mga As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(mga)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
 
-        Dim fnt As New Font("Arial", 40, FontStyle.Bold)
+        Dim fntb As New Font("Arial", 40, FontStyle.Bold)
 
-        g.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        g.DrawString("正解", fnt, Brushes.Violet, 16, 36)
-        g.Dispose()
-        fnt.Dispose()
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mga
+        PictureBox3.Image = mgc
     End Sub
 
     Public Sub kaitogomati()
 
-        Dim mga As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(mga)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
 
-        Dim fnt As New Font("Arial", 30)
+        Dim fntb As New Font("Arial", 30)
 
-        g.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        g.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        g.DrawString("間違い", fnt, Brushes.Gray, 16, 39)
-        g.Dispose()
-        fnt.Dispose()
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mga
+        PictureBox3.Image = mgc
     End Sub
 
     Public Sub tokikata()
 
-        Dim mga As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim g As Graphics = Graphics.FromImage(mga)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
 
-        Dim fnt As New Font("Arial", 20)
-        g.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        g.DrawString("次の問題を", fnt, Brushes.SlateGray, 13, 25)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
 
-        g.DrawString("　クリック", fnt, Brushes.DimGray, 20, 65)
-        g.Dispose()
-        fnt.Dispose()
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
 
-        PictureBox3.Image = mga
+        PictureBox3.Image = mgc
     End Sub
 
 

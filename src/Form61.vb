@@ -584,50 +584,50 @@ Public Class Form61
     ''' Prompt panel shown while a problem is waiting for an answer.
     ''' </summary>
     Sub kaitomae()
-        Dim bb11 As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggb11 As Graphics = Graphics.FromImage(bb11)
-        Dim fnt As Font = New Font("Arial", 20.0F)
-        ggb11.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        ggb11.DrawString("答えを入れ", fnt, Brushes.SlateGray, 13, 25)
-        ggb11.DrawString("解答クリック", fnt, Brushes.DimGray, 10, 65)
-        ggb11.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bb11
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20.0F)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     Sub kaitogosei()
-        Dim bb11 As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggb11 As Graphics = Graphics.FromImage(bb11)
-        Dim fnt As Font = New Font("Arial", 40.0F, FontStyle.Bold)
-        ggb11.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        ggb11.DrawString("正解", fnt, Brushes.Violet, 16, 36)
-        ggb11.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bb11
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 40.0F, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     Sub kaitogomati()
-        Dim bb11 As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggb11 As Graphics = Graphics.FromImage(bb11)
-        Dim fnt As Font = New Font("Arial", 30.0F)
-        ggb11.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        ggb11.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        ggb11.DrawString("間違い", fnt, Brushes.Gray, 16, 39)
-        ggb11.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bb11
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 30.0F)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     Sub tokikata()
-        Dim bb11 As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim ggb11 As Graphics = Graphics.FromImage(bb11)
-        Dim fnt As Font = New Font("Arial", 20.0F)
-        ggb11.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        ggb11.DrawString("次の問題を", fnt, Brushes.SlateGray, 13, 25)
-        ggb11.DrawString("　クリック", fnt, Brushes.DimGray, 20, 65)
-        ggb11.Dispose()
-        fnt.Dispose()
-        PictureBox3.Image = bb11
+        Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As Font = New Font("Arial", 20.0F)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     ''' <summary>
     ''' Draws the current problem, still unanswered, into record slot monsu. reportmondai later

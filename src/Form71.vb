@@ -590,48 +590,48 @@ Public Class Form71
         End If
     End Sub
     Public Sub kaitomae()
-        Dim bk11 As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gk11 As Graphics = Graphics.FromImage(bk11)
-        Dim font20 As New System.Drawing.Font("Arial", 20)
-        gk11.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        gk11.DrawString("答えを入れ", font20, Brushes.SlateGray, 13, 25)
-        gk11.DrawString("解答クリック", font20, Brushes.DimGray, 10, 65)
-        gk11.Dispose()
-        font20.Dispose()
-        PictureBox3.Image = bk11
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New System.Drawing.Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub kaitogosei()
-        Dim bk11 As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gk11 As Graphics = Graphics.FromImage(bk11)
-        Dim font40 As New System.Drawing.Font("Arial", 40, FontStyle.Bold)
-        gk11.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        gk11.DrawString("正解", font40, Brushes.Violet, 16, 36)
-        gk11.Dispose()
-        font40.Dispose()
-        PictureBox3.Image = bk11
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New System.Drawing.Font("Arial", 40, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub kaitogomati()
-        Dim bk11 As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gk11 As Graphics = Graphics.FromImage(bk11)
-        Dim font30 As New System.Drawing.Font("Arial", 30)
-        gk11.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        gk11.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New System.Drawing.Font("Arial", 30)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
 
-        gk11.DrawString("間違い", font30, Brushes.Gray, 16, 39)
-        gk11.Dispose()
-        font30.Dispose()
-        PictureBox3.Image = bk11
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub tokikata()
-        Dim bk11 As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim gk11 As Graphics = Graphics.FromImage(bk11)
-        Dim font20 As New System.Drawing.Font("Arial", 20)
-        gk11.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        gk11.DrawString("次の問題を", font20, Brushes.SlateGray, 13, 25)
-        gk11.DrawString("　クリック", font20, Brushes.DimGray, 20, 65)
-        gk11.Dispose()
-        font20.Dispose()
-        PictureBox3.Image = bk11
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New System.Drawing.Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
     Public Sub monde()
         If kirokuhyouji = True Then

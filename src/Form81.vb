@@ -739,50 +739,50 @@ Public Class Form81
   ''' PictureBox3 panels: prompt, correct, wrong, next problem.
   ''' </summary>
   Sub kaitomae()
-    Dim a As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-    Dim g As Graphics = Graphics.FromImage(a)
-    Dim fontc As New System.Drawing.Font("Arial", 20)
-    g.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-    g.DrawString("答えを入れ", fontc, Brushes.SlateGray, 13, 25)
-    g.DrawString("解答クリック", fontc, Brushes.DimGray, 10, 65)
-    g.Dispose()
-    fontc.Dispose()
-    PictureBox3.Image = a
+    Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+    Dim gc As Graphics = Graphics.FromImage(mgc)
+    Dim fntb As New System.Drawing.Font("Arial", 20)
+    gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+    gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+    gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+    gc.Dispose()
+    fntb.Dispose()
+    PictureBox3.Image = mgc
   End Sub
 
   Sub kaitogosei()
-    Dim a As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-    Dim g As Graphics = Graphics.FromImage(a)
-    Dim fontc As New System.Drawing.Font("Arial", 40, FontStyle.Bold)
-    g.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-    g.DrawString("正解", fontc, Brushes.Violet, 16, 36)
-    g.Dispose()
-    fontc.Dispose()
-    PictureBox3.Image = a
+    Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+    Dim gc As Graphics = Graphics.FromImage(mgc)
+    Dim fntb As New System.Drawing.Font("Arial", 40, FontStyle.Bold)
+    gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+    gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+    gc.Dispose()
+    fntb.Dispose()
+    PictureBox3.Image = mgc
   End Sub
 
   Sub kaitogomati()
-    Dim a As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-    Dim g As Graphics = Graphics.FromImage(a)
-    Dim fontc As New System.Drawing.Font("Arial", 30)
-    g.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-    g.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-    g.DrawString("間違い", fontc, Brushes.Gray, 16, 39)
-    g.Dispose()
-    fontc.Dispose()
-    PictureBox3.Image = a
+    Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+    Dim gc As Graphics = Graphics.FromImage(mgc)
+    Dim fntb As New System.Drawing.Font("Arial", 30)
+    gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+    gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+    gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+    gc.Dispose()
+    fntb.Dispose()
+    PictureBox3.Image = mgc
   End Sub
 
   Sub tokikata()
-    Dim a As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-    Dim g As Graphics = Graphics.FromImage(a)
-    Dim fontc As New System.Drawing.Font("Arial", 20)
-    g.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-    g.DrawString("次の問題を", fontc, Brushes.SlateGray, 13, 25)
-    g.DrawString("　クリック", fontc, Brushes.DimGray, 20, 65)
-    g.Dispose()
-    fontc.Dispose()
-    PictureBox3.Image = a
+    Dim mgc As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+    Dim gc As Graphics = Graphics.FromImage(mgc)
+    Dim fntb As New System.Drawing.Font("Arial", 20)
+    gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+    gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+    gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+    gc.Dispose()
+    fntb.Dispose()
+    PictureBox3.Image = mgc
   End Sub
 
   ''' <summary>

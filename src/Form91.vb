@@ -489,52 +489,52 @@ Public Class Form91
     ''' displaying it.
     ''' </summary>
     Sub kaitomae()
-        Dim pi As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim pig As Graphics = Graphics.FromImage(pi)
-        Dim pfnt As New Font("Arial", 20)
-        pig.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
-        pig.DrawString("答えを入れ", pfnt, Brushes.SlateGray, 13, 25)
-        pig.DrawString("解答クリック", pfnt, Brushes.DimGray, 10, 65)
-        pig.Dispose()
-        pfnt.Dispose()
-        PictureBox3.Image = pi
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.PaleTurquoise, 0, 0, 170, 124)
+        gc.DrawString("答えを入れ", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("解答クリック", fntb, Brushes.DimGray, 10, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     Sub kaitogosei()
 
-        Dim pi As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim pig As Graphics = Graphics.FromImage(pi)
-        Dim pfnt As New Font("Arial", 40, FontStyle.Bold)
-        pig.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
-        pig.DrawString("正解", pfnt, Brushes.Violet, 16, 36)
-        pig.Dispose()
-        pfnt.Dispose()
-        PictureBox3.Image = pi
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 40, FontStyle.Bold)
+        gc.FillEllipse(Brushes.LightCyan, 0, 0, 170, 124)
+        gc.DrawString("正解", fntb, Brushes.Violet, 16, 36)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
 
     End Sub
 
     Sub kaitogomati()
-        Dim pi As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim pig As Graphics = Graphics.FromImage(pi)
-        Dim pfnt As New Font("Arial", 30)
-        pig.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
-        pig.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
-        pig.DrawString("間違い", pfnt, Brushes.Gray, 16, 39)
-        pig.Dispose()
-        pfnt.Dispose()
-        PictureBox3.Image = pi
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 30)
+        gc.FillEllipse(Brushes.Yellow, 0, 0, 170, 124)
+        gc.FillRectangle(Brushes.Yellow, 10, 10, 150, 104)
+        gc.DrawString("間違い", fntb, Brushes.Gray, 16, 39)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     Sub tokikata()
-        Dim pi As New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        Dim pig As Graphics = Graphics.FromImage(pi)
-        Dim pfnt As New Font("Arial", 20)
-        pig.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
-        pig.DrawString("次の問題を", pfnt, Brushes.SlateGray, 13, 25)
-        pig.DrawString("　クリック", pfnt, Brushes.DimGray, 20, 65)
-        pig.Dispose()
-        pfnt.Dispose()
-        PictureBox3.Image = pi
+        Dim mgc As New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        Dim gc As Graphics = Graphics.FromImage(mgc)
+        Dim fntb As New Font("Arial", 20)
+        gc.FillRectangle(Brushes.Moccasin, 0, 0, 170, 124)
+        gc.DrawString("次の問題を", fntb, Brushes.SlateGray, 13, 25)
+        gc.DrawString("　クリック", fntb, Brushes.DimGray, 20, 65)
+        gc.Dispose()
+        fntb.Dispose()
+        PictureBox3.Image = mgc
     End Sub
 
     ''' <summary>
