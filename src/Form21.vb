@@ -478,20 +478,20 @@ Public Class Form21
             monsuy = 10
         End If
         monsux = CInt(Math.Ceiling(monsu / 10))
-        Dim canvasmon As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvasall)
-        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = InterpolationMode.HighQualityBicubic
         ' The end of this method sets Form22's image to canvasall, so later calls draw a copy of
         ' it rather than drawing the bitmap onto its own Graphics.
         If Form22.PictureBox1.Image Is Nothing Then
         Else
-            Dim canvasone As Bitmap = New Bitmap(Form22.PictureBox1.Image)
-            g.DrawImage(canvasone, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
-            canvasone.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form22.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            me2.Dispose()
         End If
-        g.DrawImage(canvasmon, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        canvasmon.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form22.PictureBox1.Image = canvasall
     End Sub
     ''' <summary>
@@ -507,18 +507,18 @@ Public Class Form21
             monsuy = 10
         End If
         monsux = CInt(Math.Ceiling(monsu / 10))
-        Dim canvasmon As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(canvasall)
-        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = InterpolationMode.HighQualityBicubic
         If Form22.PictureBox1.Image Is Nothing Then
         Else
-            Dim canvasone As Bitmap = New Bitmap(Form22.PictureBox1.Image)
-            g.DrawImage(canvasone, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
-            canvasone.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form22.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form22.PictureBox1.Width, Form22.PictureBox1.Height)
+            me2.Dispose()
         End If
-        g.DrawImage(canvasmon, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        canvasmon.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form22.PictureBox1.Image = canvasall
 
         monsu = monsu + 1
@@ -534,11 +534,11 @@ Public Class Form21
         Button2.Hide()
         Button1.Show()
 
-        Dim canvas As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim ggb As Graphics = Graphics.FromImage(canvas)
-        Dim kotapen As Pen = New Pen(Color.Black, 5)
-        Dim fnt As Font = New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmoji As Font = New Font("Times New Roman", 40, (FontStyle.Bold Or FontStyle.Italic))
+        Dim me3 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
+        Dim pen1 As Pen = New Pen(Color.Black, 5)
+        Dim fnt2 As Font = New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmoji2 As Font = New Font("Times New Roman", 40, (FontStyle.Bold Or FontStyle.Italic))
 
         If uekai = 2 Then
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
@@ -563,12 +563,12 @@ Public Class Form21
             If kota1 = CDbl(TextBox7.Text) * kotafugoa And kota3 = CDbl(TextBox6.Text) And CDbl(TextBox6.Text) <> 1 Then
                 ' The record picture is tinted from x = 420 rightward, cyan for a right answer and
                 ' yellow for a wrong one, and the answer is then drawn over it.
-                ggb.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                ggb.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 Call kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -579,24 +579,24 @@ Public Class Form21
         End If
         If uekai = 3 Then
             If CDbl(TextBox5.Text) = kota1 And kota3 = 1 Then
-                ggb.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 Call kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
                 If CDbl(TextBox5.Text) = 0 And kota1 = 0 Then
-                    ggb.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     Call kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                 Else
                     If CDbl(TextBox5.Text) = da1 / fa1 And kota4 = 100 Then
-                        ggb.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                         Call kaitogosei()
                         Button1.Focus()
                         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                     Else
-                        ggb.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         Call kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                         If CheckBox1.Checked = True Then
@@ -610,12 +610,12 @@ Public Class Form21
         ' In VB, "/" gives a Double, so the rate is not rounded: 2 right out of 3 shows as
         ' 66.666…. Label6 is at least 1 once a problem has been shown.
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)).ToString
-        ggb.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        ggb.DrawString("=", fnt, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
 
 
         If uekai = 3 Then
-            ggb.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
         End If
         If uekai = 2 And fukai = 1 Then
             Dim h1 As Integer
@@ -625,13 +625,13 @@ Public Class Form21
             ' Digits are laid out 27 px wide. The bar spans the longer part, and the shorter part
             ' is shifted by half the difference. For "12" over "5", the bar runs from 515 to 579
             ' and the denominator starts at 525.5.
-            ggb.DrawLine(kotapen, 515, 54, 525 + 27 * Math.Max(h1, h2), 54)
+            g2.DrawLine(pen1, 515, 54, 525 + 27 * Math.Max(h1, h2), 54)
             If h1 > h2 Then
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + (27 * (h1 - h2)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + (27 * (h1 - h2)) / 2, 50)
             Else
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + (27 * (h2 - h1)) / 2, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + (27 * (h2 - h1)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
             End If
         End If
         If uekai = 2 And fukai = 2 Then
@@ -641,14 +641,14 @@ Public Class Form21
             h2 = TextBox6.TextLength
             ' With a sign, the sign goes at x = 500 and the whole fraction moves 30 px to the
             ' right.
-            ggb.DrawString("-", fnt, Brushes.Black, 500, 28)
-            ggb.DrawLine(kotapen, 545, 54, 555 + 27 * Math.Max(h1, h2), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(h1, h2), 54)
             If h1 > h2 Then
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (h1 - h2)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (h1 - h2)) / 2, 50)
             Else
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (h2 - h1)) / 2, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (h2 - h1)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
         If uekai = 2 And fukai = 3 Then
@@ -656,21 +656,21 @@ Public Class Form21
             Dim h2 As Integer
             h1 = TextBox7.TextLength
             h2 = TextBox6.TextLength
-            ggb.DrawString("+", fnt, Brushes.Black, 500, 28)
-            ggb.DrawLine(kotapen, 545, 54, 555 + 27 * Math.Max(h1, h2), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(h1, h2), 54)
             If h1 > h2 Then
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (h1 - h2)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (h1 - h2)) / 2, 50)
             Else
-                ggb.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (h2 - h1)) / 2, 3)
-                ggb.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (h2 - h1)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
-        ggb.Dispose()
-        kotapen.Dispose()
-        fnt.Dispose()
-        fnmoji.Dispose()
-        PictureBox1.Image = canvas
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' This must be set before reportmondai runs, so the next Button1 click does not advance
         ' monsu a second time.

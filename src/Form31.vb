@@ -433,22 +433,22 @@ mondai123454321:
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim gh As New Bitmap(PictureBox1.Image)
-        Dim gt As Graphics = Graphics.FromImage(canvasall)
-        gt.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form32.PictureBox1.Image IsNot Nothing Then
             ' The current record image is copied first. Once assigned, it is canvasall itself, and
             ' the copy keeps the source apart from the bitmap being drawn on.
-            Dim zen As New Bitmap(Form32.PictureBox1.Image)
+            Dim me2 As New Bitmap(Form32.PictureBox1.Image)
 
-            gt.DrawImage(zen, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
-            zen.Dispose()
+            gm.DrawImage(me2, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            me2.Dispose()
         End If
         ' Cells are 240 px apart horizontally and 60 px vertically, while each image is 200x55,
         ' which leaves a gap between cells.
-        gt.DrawImage(gh, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        gt.Dispose()
-        gh.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
 
         Form32.PictureBox1.Image = canvasall
 
@@ -467,18 +467,18 @@ mondai123454321:
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim gh As New Bitmap(PictureBox1.Image)
-        Dim gt As Graphics = Graphics.FromImage(canvasall)
-        gt.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form32.PictureBox1.Image IsNot Nothing Then
-            Dim zen As New Bitmap(Form32.PictureBox1.Image)
-            gt.DrawImage(zen, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
-            zen.Dispose()
+            Dim me2 As New Bitmap(Form32.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form32.PictureBox1.Width, Form32.PictureBox1.Height)
+            me2.Dispose()
 
         End If
-        gt.DrawImage(gh, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        gt.Dispose()
-        gh.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form32.PictureBox1.Image = canvasall
 
         monsu = monsu + 1
@@ -491,11 +491,11 @@ mondai123454321:
     Public Sub kurikaito()
         Button2.Hide()
         Button1.Show()
-        Dim pic As New Bitmap(PictureBox1.Image)
-        Dim gpic As Graphics = Graphics.FromImage(pic)
-        Dim p As New Pen(Color.Black, 5)
-        Dim fnt1 As New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmoji As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+        Dim me3 As New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
+        Dim pen1 As New Pen(Color.Black, 5)
+        Dim fnt2 As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmoji2 As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
         If uekai = 2 Then
             ' An empty field restores the check button and leaves without scoring, so the user can
             ' answer again.
@@ -509,12 +509,12 @@ mondai123454321:
             ' TextBox7 is the numerator and TextBox6 the denominator. kotafugoa applies the chosen
             ' sign to the numerator.
             If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And TextBox6.Text <> 1 Then
-                gpic.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                gpic.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
 
@@ -538,23 +538,23 @@ mondai123454321:
 
             ' Text compared with an Integer is converted to a number first, so "07" matches 7.
             If TextBox5.Text = kota1 And kota3 = 1 Then
-                gpic.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
                 If TextBox5.Text = 0 And kota1 = 0 Then
-                    gpic.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                 ElseIf TextBox5.Text = da1 / fa1 And kota4 = 100 Then
-                    gpic.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                 Else
-                    gpic.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                     kaitogomati()
                     Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                     If CheckBox1.Checked = True Then
@@ -570,26 +570,26 @@ mondai123454321:
         ' Accuracy is correct*100/problems as a Double printed in full, so 2 of 3 shows 66.666….
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / (Integer.Parse(Label6.Text))).ToString
 
-        gpic.DrawString("x", fnmoji, Brushes.Black, 420 + 20, 19)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 420 + 20, 19)
 
-        gpic.DrawString("=", fnt1, Brushes.Black, 420 + 50, 28)
+        g2.DrawString("=", fnt2, Brushes.Black, 420 + 50, 28)
         If uekai = 3 Then
-            gpic.DrawString(TextBox5.Text, fnt1, Brushes.Black, 420 + 80, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 420 + 80, 28)
         End If
         If uekai = 2 And fukai = 1 Then
             Dim f2u As Integer = TextBox7.TextLength
             Dim f2s As Integer = TextBox6.TextLength
             ' The fraction bar spans the longer of numerator and denominator, at 27 px per digit.
-            gpic.DrawLine(p, 95 + 420, 54, 105 + 27 * Math.Max(f2u, f2s) + 420, 54)
+            g2.DrawLine(pen1, 95 + 420, 54, 105 + 27 * Math.Max(f2u, f2s) + 420, 54)
 
             ' The shorter part is centred by half the digit difference. "12" over "5" shifts the 5
             ' right by 13.5 px.
             If f2u > f2s Then
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 92 + 420, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 92 + 420 + (27 * (f2u - f2s)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 92 + 420, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 92 + 420 + (27 * (f2u - f2s)) / 2, 50)
             Else
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 92 + 420 + (27 * (f2s - f2u)) / 2, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 92 + 420, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 92 + 420 + (27 * (f2s - f2u)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 92 + 420, 50)
             End If
         End If
         If uekai = 2 And fukai = 2 Then
@@ -597,35 +597,35 @@ mondai123454321:
             Dim bf2s As Integer = TextBox6.TextLength
             ' fukai 2 draws a leading "-", 3 draws a "+", and 1 draws no sign. Signed fractions
             ' start 30 px further right.
-            gpic.DrawString("-", fnt1, Brushes.Black, 420 + 80, 28)
-            gpic.DrawLine(p, 420 + 125, 54, 420 + 135 + 27 * Math.Max(bf2u, bf2s), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 420 + 80, 28)
+            g2.DrawLine(pen1, 420 + 125, 54, 420 + 135 + 27 * Math.Max(bf2u, bf2s), 54)
             If bf2u > bf2s Then
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 420 + 122, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 420 + 122 + (27 * (bf2u - bf2s)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 122, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 122 + (27 * (bf2u - bf2s)) / 2, 50)
             Else
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 420 + 122 + (27 * (bf2s - bf2u)) / 2, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 420 + 122, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 122 + (27 * (bf2s - bf2u)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 122, 50)
             End If
         End If
 
         If uekai = 2 And fukai = 3 Then
             Dim c2u As Integer = TextBox7.TextLength
             Dim c2s As Integer = TextBox6.TextLength
-            gpic.DrawString("+", fnt1, Brushes.Black, 420 + 80, 28)
-            gpic.DrawLine(p, 420 + 125, 54, 420 + 135 + 27 * Math.Max(c2u, c2s), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 420 + 80, 28)
+            g2.DrawLine(pen1, 420 + 125, 54, 420 + 135 + 27 * Math.Max(c2u, c2s), 54)
             If c2u > c2s Then
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 420 + 122, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 420 + 122 + (27 * (c2u - c2s)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 122, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 122 + (27 * (c2u - c2s)) / 2, 50)
             Else
-                gpic.DrawString(TextBox7.Text, fnt1, Brushes.Black, 420 + 122 + (27 * (c2s - c2u)) / 2, 3)
-                gpic.DrawString(TextBox6.Text, fnt1, Brushes.Black, 420 + 122, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 122 + (27 * (c2s - c2u)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 122, 50)
             End If
         End If
-        gpic.Dispose()
-        p.Dispose()
-        fnt1.Dispose()
-        fnmoji.Dispose()
-        PictureBox1.Image = pic
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' Marks the problem as answered so Button1_Click does not advance monsu a second time.
         kaitohan = True

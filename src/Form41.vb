@@ -436,20 +436,20 @@ Public Class Form41
             monsuy = 10
         End If
         monsux = Ceiling(monsu / 10)
-        Dim ba As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim bc As Graphics = Graphics.FromImage(canvasall)
-        bc.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' After the first call, the log image is canvasall itself, so it is copied to a new bitmap
         ' before being drawn back onto canvasall.
         If Form42.PictureBox1.Image Is Nothing Then
         Else
-            Dim bitm As Bitmap = New Bitmap(Form42.PictureBox1.Image)
-            bc.DrawImage(bitm, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
-            bitm.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form42.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            me2.Dispose()
         End If
-        bc.DrawImage(ba, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        bc.Dispose()
-        ba.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form42.PictureBox1.Image = canvasall
     End Sub
     Sub reportmondai()
@@ -461,19 +461,19 @@ Public Class Form41
             monsuy = 10
         End If
         monsux = Ceiling(monsu / 10)
-        Dim ba As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim bc As Graphics = Graphics.FromImage(canvasall)
-        bc.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form42.PictureBox1.Image Is Nothing Then
         Else
-            Dim bitm As Bitmap = New Bitmap(Form42.PictureBox1.Image)
-            bc.DrawImage(bitm, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
-            bitm.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form42.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form42.PictureBox1.Width, Form42.PictureBox1.Height)
+            me2.Dispose()
         End If
         ' Redraws the same slot with the marked image, then moves monsu on to the next slot.
-        bc.DrawImage(ba, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        bc.Dispose()
-        ba.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form42.PictureBox1.Image = canvasall
         monsu += 1
     End Sub
@@ -482,11 +482,11 @@ Public Class Form41
         Button1.Show()
         ' Marking draws on a copy of the problem image from x 420 onward, so both the shown
         ' problem and its log slot get the marked version.
-        Dim ba As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim bc As Graphics = Graphics.FromImage(ba)
-        Dim pen As Pen = New Pen(Color.Black, 5)
-        Dim fntm As Font = New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmoji As Font = New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+        Dim me3 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
+        Dim pen1 As Pen = New Pen(Color.Black, 5)
+        Dim fnt2 As Font = New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmoji2 As Font = New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
         If uekai = 2 Then
             ' An empty box leaves the problem open: the buttons are restored and nothing is
             ' counted or logged.
@@ -501,12 +501,12 @@ Public Class Form41
             ' whole numbers must be entered in integer mode. Because kota3 is reduced, an
             ' unreduced fraction such as 6/8 for 3/4 is marked wrong.
             If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And (Not TextBox6.Text = 1) Then
-                bc.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                bc.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 If CheckBox1.Checked = True Then
@@ -527,7 +527,7 @@ Public Class Form41
             ' Integer mode: the text is compared with kota1 by numeric conversion, so this only
             ' passes when the answer is a whole number (kota3 = 1).
             If TextBox5.Text = kota1 And kota3 = 1 Then
-                bc.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
@@ -535,17 +535,17 @@ Public Class Form41
                 ' Accepts any text that converts to 0, such as "0" or "-0", when the answer is
                 ' zero.
                 If TextBox5.Text = 0 And kota1 = 0 Then
-                    bc.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                 ElseIf TextBox5.Text = syod / syof And kota4 = 100 Then
-                    bc.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                 Else
-                    bc.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                     kaitogomati()
                     Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                     If CheckBox1.Checked = True Then
@@ -558,10 +558,10 @@ Public Class Form41
         ' Correct count × 100 / problems shown. Label6 counts every problem drawn, so unanswered
         ' ones lower the rate. Example: 2 of 3 gives 66.666…
         Label10.Text = (Integer.Parse(Label8.Text) * 100 / Integer.Parse(Label6.Text)).ToString
-        bc.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        bc.DrawString("=", fntm, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
         If uekai = 3 Then
-            bc.DrawString(TextBox5.Text, fntm, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
         End If
         If uekai = 2 And fukai = 1 Then
             Dim aa As Integer = TextBox7.TextLength
@@ -569,13 +569,13 @@ Public Class Form41
             ' The fraction bar spans the longer part at 27 px per digit, and the shorter part is
             ' shifted by half the difference. Example: 3 digits over 1 moves the denominator 27
             ' px.
-            bc.DrawLine(pen, 515, 54, 525 + 27 * Max(aa, bb), 54)
+            g2.DrawLine(pen1, 515, 54, 525 + 27 * Max(aa, bb), 54)
             If aa > bb Then
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 512, 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 512 + (27 * (aa - bb) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + (27 * (aa - bb) / 2), 50)
             Else
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 512 + (27 * (bb - aa) / 2), 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + (27 * (bb - aa) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
             End If
         End If
         If uekai = 2 And fukai = 2 Then
@@ -583,34 +583,34 @@ Public Class Form41
             Dim bb As Integer = TextBox6.TextLength
             ' The sign sits at 500, so the fraction is drawn 30 px further right than without a
             ' sign.
-            bc.DrawString("-", fntm, Brushes.Black, 500, 28)
-            bc.DrawLine(pen, 545, 54, 555 + 27 * Max(aa, bb), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Max(aa, bb), 54)
             If aa > bb Then
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 542, 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 542 + (27 * (aa - bb) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (aa - bb) / 2), 50)
             Else
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 542 + (27 * (bb - aa) / 2), 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (bb - aa) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
         If uekai = 2 And fukai = 3 Then
             Dim aa As Integer = TextBox7.TextLength
             Dim bb As Integer = TextBox6.TextLength
-            bc.DrawString("+", fntm, Brushes.Black, 500, 28)
-            bc.DrawLine(pen, 545, 54, 555 + 27 * Max(aa, bb), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Max(aa, bb), 54)
             If aa > bb Then
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 542, 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 542 + (27 * (aa - bb) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (aa - bb) / 2), 50)
             Else
-                bc.DrawString(TextBox7.Text, fntm, Brushes.Black, 542 + (27 * (bb - aa) / 2), 3)
-                bc.DrawString(TextBox6.Text, fntm, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (bb - aa) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
-        bc.Dispose()
-        pen.Dispose()
-        fntm.Dispose()
-        fnmoji.Dispose()
-        PictureBox1.Image = ba
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' Records that this problem was marked, so the next problem does not advance monsu a
         ' second time.

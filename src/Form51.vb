@@ -729,26 +729,26 @@ Public Class Form51
 
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim mgae As New Bitmap(PictureBox1.Image)
+        Dim me1 As New Bitmap(PictureBox1.Image)
 
-        Dim g As Graphics = Graphics.FromImage(canvasall)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
 
-        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
         ' Form52's current picture is copied and redrawn over canvasall before the new cell is
         ' added.
         If Form52.PictureBox1.Image IsNot Nothing Then
-            Dim mga As New Bitmap(Form52.PictureBox1.Image)
+            Dim me2 As New Bitmap(Form52.PictureBox1.Image)
             Dim r As New Rectangle(0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
 
-            g.DrawImage(mga, r)
-            mga.Dispose()
+            gm.DrawImage(me2, r)
+            me2.Dispose()
         End If
 
 
-        g.DrawImage(mgae, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        mgae.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
 
         Form52.PictureBox1.Image = canvasall
 
@@ -767,23 +767,23 @@ Public Class Form51
 
         monsux = Math.Ceiling(monsu / 10)
 
-        Dim mgae As New Bitmap(PictureBox1.Image)
+        Dim me1 As New Bitmap(PictureBox1.Image)
 
-        Dim g As Graphics = Graphics.FromImage(canvasall)
-        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
         If Form52.PictureBox1.Image IsNot Nothing Then
-            Dim mga As New Bitmap(Form52.PictureBox1.Image)
+            Dim me2 As New Bitmap(Form52.PictureBox1.Image)
             Dim r As New Rectangle(0, 0, Form52.PictureBox1.Width, Form52.PictureBox1.Height)
 
-            g.DrawImage(mga, r)
-            mga.Dispose()
+            gm.DrawImage(me2, r)
+            me2.Dispose()
         End If
 
 
-        g.DrawImage(mgae, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        mgae.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
 
         Form52.PictureBox1.Image = canvasall
 
@@ -798,14 +798,14 @@ Public Class Form51
 
         Button1.Show()
 
-        Dim mgae As New Bitmap(PictureBox1.Image)
-        Dim g As Graphics = Graphics.FromImage(mgae)
+        Dim me3 As New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
 
-        Dim pen As New Pen(Color.Black, 5)
+        Dim pen1 As New Pen(Color.Black, 5)
 
-        Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnt2 As New Font("ＭＳ Ｐゴシック", 40)
 
-        Dim fnmoji As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+        Dim fnmoji2 As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
         ' uekai 2 is fraction input. TextBox7 is the numerator above the bar, TextBox6 the
         ' denominator, and the sign comes from kotafugoa.
         If uekai = 2 Then
@@ -824,7 +824,7 @@ Public Class Form51
             ' 1, since it is compared with the reduced kota1 / kota3. 12/14 for 6/7 counts as
             ' wrong, and an integer answer must be typed in integer mode.
             If kota1 = (CDbl(TextBox7.Text) * kotafugoa) And kota3 = CDbl(TextBox6.Text) And CDbl(TextBox6.Text) <> 1 Then
-                g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
 
                 kaitogosei()
                 Button1.Focus()
@@ -834,7 +834,7 @@ Public Class Form51
             Else
 
 
-                g.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
 
                 kaitogomati()
 
@@ -864,7 +864,7 @@ Public Class Form51
             ' Integer mode accepts the integer when the answer's denominator is 1, zero when the
             ' numerator is 0, or a decimal equal to syod / syof.
             If CDbl(TextBox5.Text) = kota1 And kota3 = 1 Then
-                g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
 
 
                 kaitogosei()
@@ -874,7 +874,7 @@ Public Class Form51
 
             Else
                 If CDbl(TextBox5.Text) = 0 And kota1 = 0 Then
-                    g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
 
 
                     kaitogosei()
@@ -886,7 +886,7 @@ Public Class Form51
                     ' This is exact Double equality. A terminating value such as 0.75 for 3/4
                     ' matches; a typed rounding of 6/7 does not.
                     If CDbl(TextBox5.Text) = syod / syof And kota4 = 100 Then
-                        g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
 
 
                         kaitogosei()
@@ -896,7 +896,7 @@ Public Class Form51
 
                     Else
 
-                        g.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
 
                         kaitogomati()
 
@@ -920,12 +920,12 @@ Public Class Form51
 
         ' The answer is written into the right part of the problem image, from x 420, over the
         ' cyan or yellow fill.
-        g.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        g.DrawString("=", fnt, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
 
         If uekai = 3 Then
 
-            g.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
         End If
 
 
@@ -935,20 +935,20 @@ Public Class Form51
             ' The bar length follows the longer of numerator and denominator at 27 px per digit,
             ' and the shorter one is centred. For example, "12" over "5" shifts the "5" by 13.5
             ' px.
-            g.DrawLine(pen, 515, 54, 525 + 27 * Math.Max(ta, tb), 54)
+            g2.DrawLine(pen1, 515, 54, 525 + 27 * Math.Max(ta, tb), 54)
 
 
             If ta > tb Then
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + 27 * (ta - tb) / 2, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + 27 * (ta - tb) / 2, 50)
 
             Else
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + 27 * (tb - ta) / 2, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + 27 * (tb - ta) / 2, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
 
             End If
         End If
@@ -959,21 +959,21 @@ Public Class Form51
             Dim ta As Integer = TextBox7.TextLength
             Dim tb As Integer = TextBox6.TextLength
 
-            g.DrawString("-", fnt, Brushes.Black, 500, 28)
-            g.DrawLine(pen, 545, 54, 555 + 27 * Math.Max(ta, tb), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(ta, tb), 54)
 
 
             If ta > tb Then
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + 27 * (ta - tb) / 2, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + 27 * (ta - tb) / 2, 50)
 
             Else
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + 27 * (tb - ta) / 2, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + 27 * (tb - ta) / 2, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
 
             End If
 
@@ -982,30 +982,30 @@ Public Class Form51
             Dim ta As Integer = TextBox7.TextLength
             Dim tb As Integer = TextBox6.TextLength
 
-            g.DrawString("+", fnt, Brushes.Black, 500, 28)
-            g.DrawLine(pen, 545, 54, 555 + 27 * Math.Max(ta, tb), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(ta, tb), 54)
 
 
             If ta > tb Then
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + 27 * (ta - tb) / 2, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + 27 * (ta - tb) / 2, 50)
 
             Else
 
-                g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + 27 * (tb - ta) / 2, 3)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + 27 * (tb - ta) / 2, 3)
 
-                g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
 
             End If
         End If
 
-        g.Dispose()
-        pen.Dispose()
-        fnt.Dispose()
-        fnmoji.Dispose()
-        PictureBox1.Image = mgae
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' kaitohan marks the problem as answered, so Button1_Click does not advance monsu a second
         ' time. reportmondai then stores the marked image and moves on to the next cell.

@@ -646,23 +646,23 @@ Public Class Form61
         monsux = Ceiling(monsu / 10)
 
 
-        Dim mg As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
 
-        Dim g As Graphics = Graphics.FromImage(canvasall)
-        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = InterpolationMode.HighQualityBicubic
         ' Form62 usually shows canvasall itself, so the sheet is redrawn onto itself from a
         ' separate copy.
         If Form62.PictureBox1.Image Is Nothing Then
 
         Else
-            Dim gg As Bitmap = New Bitmap(Form62.PictureBox1.Image)
-            g.DrawImage(gg, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
-            gg.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form62.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            me2.Dispose()
         End If
 
-        g.DrawImage(mg, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        mg.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
 
         Form62.PictureBox1.Image = canvasall
     End Sub
@@ -679,23 +679,23 @@ Public Class Form61
             monsuy = 10
         End If
         monsux = Ceiling(monsu / 10)
-        Dim mg As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
 
 
-        Dim g As Graphics = Graphics.FromImage(canvasall)
-        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = InterpolationMode.HighQualityBicubic
 
         If Form62.PictureBox1.Image Is Nothing Then
 
         Else
-            Dim gg As Bitmap = New Bitmap(Form62.PictureBox1.Image)
-            g.DrawImage(gg, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
-            gg.Dispose()
+            Dim me2 As Bitmap = New Bitmap(Form62.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form62.PictureBox1.Width, Form62.PictureBox1.Height)
+            me2.Dispose()
         End If
 
-        g.DrawImage(mg, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        g.Dispose()
-        mg.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
 
         Form62.PictureBox1.Image = canvasall
         monsu = monsu + 1
@@ -707,11 +707,11 @@ Public Class Form61
     Sub kurikaito()
         Button2.Hide()
         Button1.Show()
-        Dim mkt As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim gkt As Graphics = Graphics.FromImage(mkt)
-        Dim pkt As Pen = New Pen(Color.Black, 5)
-        Dim fnt As Font = New Font("ＭＳ Ｐゴシック", 40.0F)
-        Dim fnmoji As Font = New Font("Times New Roman", 40.0F, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+        Dim me3 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
+        Dim pen1 As Pen = New Pen(Color.Black, 5)
+        Dim fnt2 As Font = New Font("ＭＳ Ｐゴシック", 40.0F)
+        Dim fnmoji2 As Font = New Font("Times New Roman", 40.0F, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
 
         ' Fraction entry: TextBox7 is the numerator and TextBox6 the denominator.
         If uekai = 2 Then
@@ -726,13 +726,13 @@ Public Class Form61
             ' wrong. A denominator of 1 is rejected, so whole answers, zero included, must be
             ' given in whole/decimal entry.
             If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And TextBox6.Text <> 1 Then
-                gkt.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
 
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
             Else
-                gkt.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString()
                 If CheckBox1.Checked = True Then
@@ -753,13 +753,13 @@ Public Class Form61
             End If
             ' Whole answers compare numerically, so "3.0" also matches 3.
             If TextBox5.Text = kota1 And kota3 = 1 Then
-                gkt.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
             Else
                 If TextBox5.Text = 0 And kota1 = 0 Then
-                    gkt.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
@@ -767,12 +767,12 @@ Public Class Form61
                     ' Matches only when the typed decimal gives the same Double as syod / syof.
                     ' For example, "0.25" matches 1/4.
                     If TextBox5.Text = syod / syof And kota4 = 100 Then
-                        gkt.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                         kaitogosei()
                         Button1.Focus()
                         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString()
                     Else
-                        gkt.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString()
                         If CheckBox1.Checked = True Then
@@ -787,10 +787,10 @@ Public Class Form61
         ' Success rate in percent, using floating division. For example, 2 correct out of 3 shows
         ' 66.666...
         Label10.Text = (Integer.Parse(Label8.Text) * 100 / Integer.Parse(Label6.Text)).ToString()
-        gkt.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        gkt.DrawString("=", fnt, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
         If uekai = 3 Then
-            gkt.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
         End If
         ' The fraction bar is 27 pixels per digit of the longer part, and the shorter part is
         ' shifted by half the difference. For example, with 12 over 5 the bar ends at 579 and the
@@ -799,13 +799,13 @@ Public Class Form61
 
             Dim f2d1 As Integer = TextBox7.TextLength
             Dim f2d2 As Integer = TextBox6.TextLength
-            gkt.DrawLine(pkt, 515, 54, 525 + 27 * Max(f2d1, f2d2), 54)
+            g2.DrawLine(pen1, 515, 54, 525 + 27 * Max(f2d1, f2d2), 54)
             If f2d1 > f2d2 Then
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + (27 * (f2d1 - f2d2) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + (27 * (f2d1 - f2d2) / 2), 50)
             Else
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + (27 * (f2d2 - f2d1) / 2), 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + (27 * (f2d2 - f2d1) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
             End If
 
         End If
@@ -814,36 +814,36 @@ Public Class Form61
         If uekai = 2 And fukai = 2 Then
             Dim f2d_1 As Integer = TextBox7.TextLength
             Dim f2d_2 As Integer = TextBox6.TextLength
-            gkt.DrawString("-", fnt, Brushes.Black, 500, 28)
-            gkt.DrawLine(pkt, 545, 54, 555 + 27 * Max(f2d_1, f2d_2), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Max(f2d_1, f2d_2), 54)
 
             If f2d_1 > f2d_2 Then
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (f2d_1 - f2d_2) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (f2d_1 - f2d_2) / 2), 50)
             Else
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (f2d_2 - f2d_1) / 2), 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (f2d_2 - f2d_1) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
 
         End If
         If uekai = 2 And fukai = 3 Then
             Dim f2d_1 As Integer = TextBox7.TextLength
             Dim f2d_2 As Integer = TextBox6.TextLength
-            gkt.DrawString("+", fnt, Brushes.Black, 500, 28)
-            gkt.DrawLine(pkt, 545, 54, 555 + 27 * Max(f2d_1, f2d_2), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Max(f2d_1, f2d_2), 54)
             If f2d_1 > f2d_2 Then
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (f2d_1 - f2d_2) / 2), 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (f2d_1 - f2d_2) / 2), 50)
             Else
-                gkt.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (f2d_2 - f2d_1) / 2), 3)
-                gkt.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (f2d_2 - f2d_1) / 2), 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
-        gkt.Dispose()
-        pkt.Dispose()
-        fnt.Dispose()
-        fnmoji.Dispose()
-        PictureBox1.Image = mkt
+        g2.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' kaitohan stops Button1 from advancing monsu a second time; reportmondai has already done
         ' so.

@@ -646,19 +646,19 @@ Public Class Form71
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim bbb As New Bitmap(PictureBox1.Image)
-        Dim ggg As Graphics = Graphics.FromImage(canvasall)
-        ggg.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The current record image is copied into a new bitmap, then drawn over canvasall before
         ' the new cell is added.
         If Form72.PictureBox1.Image Is Nothing = False Then
-            Dim bbb2 As New Bitmap(Form72.PictureBox1.Image)
-            ggg.DrawImage(bbb2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
-            bbb2.Dispose()
+            Dim me2 As New Bitmap(Form72.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
+            me2.Dispose()
         End If
-        ggg.DrawImage(bbb, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        ggg.Dispose()
-        bbb.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form72.PictureBox1.Image = canvasall
     End Sub
     ''' <summary>
@@ -674,17 +674,17 @@ Public Class Form71
             monsuy = 10
         End If
         monsux = Math.Ceiling(monsu / 10)
-        Dim bbb As New Bitmap(PictureBox1.Image)
-        Dim ggg As Graphics = Graphics.FromImage(canvasall)
-        ggg.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim gm As Graphics = Graphics.FromImage(canvasall)
+        gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         If Form72.PictureBox1.Image Is Nothing = False Then
-            Dim bbb2 As New Bitmap(Form72.PictureBox1.Image)
-            ggg.DrawImage(bbb2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
-            bbb2.Dispose()
+            Dim me2 As New Bitmap(Form72.PictureBox1.Image)
+            gm.DrawImage(me2, 0, 0, Form72.PictureBox1.Width, Form72.PictureBox1.Height)
+            me2.Dispose()
         End If
-        ggg.DrawImage(bbb, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-        ggg.Dispose()
-        bbb.Dispose()
+        gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+        gm.Dispose()
+        me1.Dispose()
         Form72.PictureBox1.Image = canvasall
         monsu = monsu + 1
     End Sub
@@ -695,9 +695,9 @@ Public Class Form71
     Public Sub kurikaito()
         Button2.Hide()
         Button1.Show()
-        Dim bbb As New Bitmap(PictureBox1.Image)
-        Dim ggg As Graphics = Graphics.FromImage(bbb)
-        Dim bunpen As New Pen(Color.Black, 5)
+        Dim me3 As New Bitmap(PictureBox1.Image)
+        Dim g2 As Graphics = Graphics.FromImage(me3)
+        Dim pen1 As New Pen(Color.Black, 5)
         Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
         Dim fnmoji As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
 
@@ -715,12 +715,12 @@ Public Class Form71
             ' denominator of 1 is refused, so whole numbers must be typed in integer mode.
             ' Example: for -3/2, "-" with 3 over 2 is right, and 6 over 4 is wrong.
             If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And TextBox6.Text <> 1 Then
-                ggg.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
-                ggg.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                 kaitogomati()
                 Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                 ' With CheckBox1 ticked, the solution form opens on a wrong answer.
@@ -742,13 +742,13 @@ Public Class Form71
             ' so "3" and "3.0" both match 3. A whole-number answer counts only when the reduced
             ' denominator is 1.
             If TextBox5.Text = kota1 And kota3 = 1 Then
-                ggg.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                 kaitogosei()
                 Button1.Focus()
                 Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
             Else
                 If TextBox5.Text = 0 And kota1 = 0 Then
-                    ggg.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                    g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                     kaitogosei()
                     Button1.Focus()
                     Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
@@ -757,12 +757,12 @@ Public Class Form71
                     ' such as 1/3 matches only if the typed digits parse to the same Double as
                     ' syod / syof.
                     If TextBox5.Text = syod / syof And kota4 = 100 Then
-                        ggg.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
                         kaitogosei()
                         Button1.Focus()
                         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
                     Else
-                        ggg.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+                        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
                         kaitogomati()
                         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
                         If CheckBox1.Checked Then
@@ -776,10 +776,10 @@ Public Class Form71
 
         ' "/" gives a Double, so the rate can show many decimals, e.g. 66.666… for 2 of 3.
         Label10.Text = (Integer.Parse(Label8.Text) * 100 / Integer.Parse(Label6.Text)).ToString
-        ggg.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        ggg.DrawString("=", fnt, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt, Brushes.Black, 470, 28)
         If uekai = 3 Then
-            ggg.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
         End If
         If uekai = 2 And fukai = 1 Then
             Dim dtm7 As Integer = TextBox7.TextLength
@@ -787,48 +787,48 @@ Public Class Form71
             ' The bar is 27 px per digit of the longer part, and the shorter part is shifted right
             ' by half the digit difference. Example: 12 over 5 puts the 5 at 525.5, and the bar
             ' runs from 515 to 579.
-            ggg.DrawLine(bunpen, 515, 54, 525 + 27 * Math.Max(dtm7, dtm6), 54)
+            g2.DrawLine(pen1, 515, 54, 525 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + (27 * (dtm6 - dtm7)) / 2, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
             End If
         End If
         ' With a sign, the sign is drawn at x 500 and the whole fraction moves 30 px right.
         If uekai = 2 And fukai = 2 Then
             Dim dtm7 As Integer = TextBox7.TextLength
             Dim dtm6 As Integer = TextBox6.TextLength
-            ggg.DrawString("-", fnt, Brushes.Black, 500, 28)
-            ggg.DrawLine(bunpen, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
+            g2.DrawString("-", fnt, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
             End If
         End If
         If uekai = 2 And fukai = 3 Then
             Dim dtm7 As Integer = TextBox7.TextLength
             Dim dtm6 As Integer = TextBox6.TextLength
-            ggg.DrawString("+", fnt, Brushes.Black, 500, 28)
-            ggg.DrawLine(bunpen, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
+            g2.DrawString("+", fnt, Brushes.Black, 500, 28)
+            g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                ggg.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
-                ggg.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
             End If
         End If
 
-        ggg.Dispose()
-        bunpen.Dispose()
+        g2.Dispose()
+        pen1.Dispose()
         fnt.Dispose()
         fnmoji.Dispose()
-        PictureBox1.Image = bbb
+        PictureBox1.Image = me3
         PictureBox1.BringToFront()
         kaitohan = True
 

@@ -799,18 +799,18 @@ Public Class Form81
       monsuy = 10
     End If
     monsux = Math.Ceiling(monsu / 10)
-    Dim a As Bitmap = New Bitmap(PictureBox1.Image)
-    Dim g As Graphics = Graphics.FromImage(canvasall)
-    g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+    Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+    Dim gm As Graphics = Graphics.FromImage(canvasall)
+    gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
     ' Form82's current picture is copied in first so cells already on the sheet stay.
     If Form82.PictureBox1.Image IsNot Nothing Then
-      Dim mg As Bitmap = New Bitmap(Form82.PictureBox1.Image)
-      g.DrawImage(mg, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
-      mg.Dispose()
+      Dim me2 As Bitmap = New Bitmap(Form82.PictureBox1.Image)
+      gm.DrawImage(me2, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
+      me2.Dispose()
     End If
-    g.DrawImage(a, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-    g.Dispose()
-    a.Dispose()
+    gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+    gm.Dispose()
+    me1.Dispose()
     Form82.PictureBox1.Image = canvasall
   End Sub
 
@@ -827,17 +827,17 @@ Public Class Form81
       monsuy = 10
     End If
     monsux = Math.Ceiling(monsu / 10)
-    Dim a As Bitmap = New Bitmap(PictureBox1.Image)
-    Dim g As Graphics = Graphics.FromImage(canvasall)
-    g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+    Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+    Dim gm As Graphics = Graphics.FromImage(canvasall)
+    gm.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
     If Form82.PictureBox1.Image IsNot Nothing Then
-      Dim mg As Bitmap = New Bitmap(Form82.PictureBox1.Image)
-      g.DrawImage(mg, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
-      mg.Dispose()
+      Dim me2 As Bitmap = New Bitmap(Form82.PictureBox1.Image)
+      gm.DrawImage(me2, 0, 0, Form82.PictureBox1.Width, Form82.PictureBox1.Height)
+      me2.Dispose()
     End If
-    g.DrawImage(a, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
-    g.Dispose()
-    a.Dispose()
+    gm.DrawImage(me1, (monsux - 1) * 240, (monsuy - 1) * 60, 200, 55)
+    gm.Dispose()
+    me1.Dispose()
     Form82.PictureBox1.Image = canvasall
 
     monsu += 1
@@ -854,9 +854,9 @@ Public Class Form81
     Button2.Hide()
     Button1.Show()
 
-    Dim a As Bitmap = New Bitmap(PictureBox1.Image)
-    Dim g As Graphics = Graphics.FromImage(a)
-    Dim p As Pen = New Pen(Color.Black, 5)
+    Dim me3 As Bitmap = New Bitmap(PictureBox1.Image)
+    Dim g2 As Graphics = Graphics.FromImage(me3)
+    Dim pen1 As Pen = New Pen(Color.Black, 5)
     Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
     Dim fnmoji As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
 
@@ -872,12 +872,12 @@ Public Class Form81
       ' need whole-number mode.
       If kota1 = TextBox7.Text * kotafugoa And kota3 = TextBox6.Text And TextBox6.Text <> 1 Then
 
-        g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
         kaitogosei()
         Button1.Focus()
         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
       Else
-        g.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+        g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
         kaitogomati()
         Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
         If CheckBox1.Checked Then
@@ -900,24 +900,24 @@ Public Class Form81
       ' equal to syod/syof, e.g. "-1.5" for −3/2. A fraction with no finite decimal, such as 1/3,
       ' cannot match as a decimal.
       If TextBox5.Text = kota1 And kota3 = 1 Then
-        g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+        g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
         kaitogosei()
         Button1.Focus()
         Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
       Else
         If TextBox5.Text = 0 And kota1 = 0 Then
-          g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+          g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
           kaitogosei()
           Button1.Focus()
           Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
         Else
           If TextBox5.Text = syod / syof And kota4 = 100 Then
-            g.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
+            g2.FillRectangle(Brushes.LightCyan, 420, 0, 214, 206)
             kaitogosei()
             Button1.Focus()
             Label8.Text = (Integer.Parse(Label8.Text) + 1).ToString
           Else
-            g.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
+            g2.FillRectangle(Brushes.Yellow, 420, 0, 214, 206)
             kaitogomati()
             Label13.Text = (Integer.Parse(Label13.Text) + 1).ToString
             If CheckBox1.Checked Then
@@ -932,11 +932,11 @@ Public Class Form81
     ' Percent correct, unrounded: 2 of 3 gives 66.666….
     Label10.Text = (Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)
 
-    g.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-    g.DrawString("=", fnt, Brushes.Black, 470, 28)
+    g2.DrawString("x", fnmoji, Brushes.Black, 440, 19)
+    g2.DrawString("=", fnt, Brushes.Black, 470, 28)
 
     If uekai = 3 Then
-      g.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+      g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
     End If
 
     ' The bar is 10 + 27 px per digit of the longer part, and the shorter part shifts by half the
@@ -944,13 +944,13 @@ Public Class Form81
     If uekai = 2 And fukai = 1 Then
       Dim m As Integer = TextBox7.TextLength
       Dim n As Integer = TextBox6.TextLength
-      g.DrawLine(p, 515, 54, 515 + 10 + 27 * Math.Max(m, n), 54)
+      g2.DrawLine(pen1, 515, 54, 515 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + ((27 * (m - n)) / 2), 50)
       Else
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + ((27 * (n - m)) / 2), 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
       End If
     End If
 
@@ -959,36 +959,36 @@ Public Class Form81
     If uekai = 2 And fukai = 2 Then
       Dim m As Integer = TextBox7.TextLength
       Dim n As Integer = TextBox6.TextLength
-      g.DrawString("-", fnt, Brushes.Black, 500, 28)
-      g.DrawLine(p, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
+      g2.DrawString("-", fnt, Brushes.Black, 500, 28)
+      g2.DrawLine(pen1, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
       Else
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
       End If
     End If
 
     If uekai = 2 And fukai = 3 Then
       Dim m As Integer = TextBox7.TextLength
       Dim n As Integer = TextBox6.TextLength
-      g.DrawString("+", fnt, Brushes.Black, 500, 28)
-      g.DrawLine(p, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
+      g2.DrawString("+", fnt, Brushes.Black, 500, 28)
+      g2.DrawLine(pen1, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
       Else
-        g.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
-        g.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
       End If
     End If
 
-    g.Dispose()
-    p.Dispose()
+    g2.Dispose()
+    pen1.Dispose()
     fnt.Dispose()
     fnmoji.Dispose()
-    PictureBox1.Image = a
+    PictureBox1.Image = me3
     PictureBox1.BringToFront()
 
     ' kaitohan records that this problem was logged, so Button1 does not advance monsu again.

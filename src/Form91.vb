@@ -611,9 +611,9 @@ Public Class Form91
         Button1.Show()
         Dim me3 As New Bitmap(PictureBox1.Image)
         Dim g2 As Graphics = Graphics.FromImage(me3)
-        Dim pen2 As New Pen(Color.Black, 5)
-        Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnm As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+        Dim pen1 As New Pen(Color.Black, 5)
+        Dim fnt2 As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmoji2 As New Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
 
         If uekai = 2 Then
             If TextBox6.Text = "" Or TextBox7.Text = "" Then
@@ -686,10 +686,10 @@ Public Class Form91
         ' Percent of shown questions answered correctly, not rounded. Example: 2 of 3 shows
         ' 66.666…
         Label10.Text = ((Integer.Parse(Label8.Text) * 100) / (Integer.Parse(Label6.Text))).ToString
-        g2.DrawString("x", fnm, Brushes.Black, 420 + 20, 19)
-        g2.DrawString("=", fnt, Brushes.Black, 420 + 50, 19 + 9)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 420 + 20, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 420 + 50, 19 + 9)
         If uekai = 3 Then
-            g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 420 + 80, 19 + 9)
         End If
 
         ' The fraction bar is 27 px per character of the longer part. The shorter part is centred:
@@ -698,13 +698,13 @@ Public Class Form91
 
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            g2.DrawLine(pen2, 515, 54, 420 + 85 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawLine(pen1, 515, 54, 420 + 85 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 82, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 82 + (27 * (fl - fs)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 82 + (27 * (fs - fl)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 82, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 82 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 82, 50)
             End If
         End If
 
@@ -713,35 +713,35 @@ Public Class Form91
         If uekai = 2 And fukai = 2 Then
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            g2.DrawString("-", fnt, Brushes.Black, 420 + 80, 19 + 9)
-            g2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawString("-", fnt2, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawLine(pen1, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 112, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 112, 50)
             End If
         End If
 
         If uekai = 2 And fukai = 3 Then
             Dim fl As Integer = TextBox7.TextLength
             Dim fs As Integer = TextBox6.TextLength
-            g2.DrawString("+", fnt, Brushes.Black, 420 + 80, 19 + 9)
-            g2.DrawLine(pen2, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
+            g2.DrawString("+", fnt2, Brushes.Black, 420 + 80, 19 + 9)
+            g2.DrawLine(pen1, 545, 54, 420 + 115 + 20 + 27 * Math.Max(fl, fs), 54)
             If fl > fs Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 112, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 112 + (27 * (fl - fs)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 420 + 10 + 112, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 420 + 10 + 112 + (27 * (fs - fl)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 420 + 10 + 112, 50)
             End If
         End If
 
         g2.Dispose()
-        pen2.Dispose()
-        fnt.Dispose()
-        fnm.Dispose()
+        pen1.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
         PictureBox1.Image = me3
         PictureBox1.BringToFront()
         ' reportmondai advances monsu, so kurikaito must run only once per question. Button2 is
