@@ -197,55 +197,55 @@ Public Class Form21
 
         uekai = 1
         uekaib = 1
-        Dim bm As Bitmap = New Bitmap(800, 100)
-        Dim g As Graphics = Graphics.FromImage(bm)
-        g.FillRectangle(Brushes.White, 0, 0, 800, 114)
-        Dim fnt As Font = New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmoji2 As Font = New Font("Times New Roman", 40, FontStyle.Bold)
+        Dim mgbase As Bitmap = New Bitmap(800, 100)
+        Dim gbase As Graphics = Graphics.FromImage(mgbase)
+        gbase.FillRectangle(Brushes.White, 0, 0, 800, 114)
+        Dim fntm As Font = New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmojim As Font = New Font("Times New Roman", 40, FontStyle.Bold)
         Dim sspeed As Integer
-        PictureBox1.Image = bm
+        PictureBox1.Image = mgbase
 
-        Dim canvas As Bitmap = New Bitmap(PictureBox1.Image)
-        Dim canvas2 As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim ggc As Graphics = Graphics.FromImage(canvas2)
-        ggc.InterpolationMode = InterpolationMode.HighQualityBicubic
-        ggc.DrawImage(canvas, 0, 0, 420, 370)
+        Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+        Dim me2 As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim m2 As Graphics = Graphics.FromImage(me2)
+        m2.InterpolationMode = InterpolationMode.HighQualityBicubic
+        m2.DrawImage(me1, 0, 0, 420, 370)
 
-        Dim buntpen As Pen = New Pen(Color.Black, 5)
+        Dim pen1 As Pen = New Pen(Color.Black, 5)
 
 
-        Dim ram1 As Random = New Random
+        Dim rnd As Random = New Random
         ' The upper bound of Next is exclusive, so each value is 0 to 9 or −1 to −9, with even
         ' odds for the sign. fa2 and ba1 never start at 0, but fa1 and kota1 can.
-        If ram1.Next(0, 4) < 2 Then
-            fa1 = ram1.Next(0, 10)
+        If rnd.Next(0, 4) < 2 Then
+            fa1 = rnd.Next(0, 10)
         Else
-            fa1 = ram1.Next(1, 10) * -1
+            fa1 = rnd.Next(1, 10) * -1
         End If
-        If ram1.Next(0, 4) < 2 Then
-            fa2 = ram1.Next(1, 10)
+        If rnd.Next(0, 4) < 2 Then
+            fa2 = rnd.Next(1, 10)
         Else
-            fa2 = ram1.Next(1, 10) * -1
+            fa2 = rnd.Next(1, 10) * -1
         End If
         ' This keeps fa1 ≠ fa2, so fa1 − fa2 is never zero and kota1 is the only solution. If both
         ' are 9, fa1 becomes 10.
         If fa1 = fa2 Then
             fa1 = fa1 + 1
         End If
-        If ram1.Next(0, 4) < 2 Then
-            ba1 = ram1.Next(1, 10)
+        If rnd.Next(0, 4) < 2 Then
+            ba1 = rnd.Next(1, 10)
         Else
-            ba1 = ram1.Next(1, 10) * -1
+            ba1 = rnd.Next(1, 10) * -1
         End If
-        If ram1.Next(0, 4) < 2 Then
-            kota1 = ram1.Next(0, 10)
+        If rnd.Next(0, 4) < 2 Then
+            kota1 = rnd.Next(0, 10)
         Else
-            kota1 = ram1.Next(1, 10) * -1
+            kota1 = rnd.Next(1, 10) * -1
         End If
         ' Both cases build the equation so that kota1 solves it. moncase 0 gives fa1·x = fa2·x +
         ' da1 with da1 = (fa1 − fa2)·kota1. moncase 1 gives fa1·x + ba1 = fa2·x with ba1 = (fa2 −
         ' fa1)·kota1. Example: fa1 = 4, fa2 = 2, kota1 = 3 in moncase 0 gives 4x = 2x + 6.
-        If ram1.Next(0, 4) < 2 Then
+        If rnd.Next(0, 4) < 2 Then
             ba1 = 0
             da1 = fa1 * kota1 + ba1 - fa2 * kota1
             moncase = 0
@@ -317,40 +317,40 @@ Public Class Form21
         ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
         ' With no x term and no constant on the left, the left side is drawn as "0".
         If fa1 = 0 And ba1 = 0 Then
-            ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+            ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
             sdis3 = f2.Length * 30
-            ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
+            ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + 60, 23)
             ggb.DrawString("x", fnmoji, Brushes.Black, (sdis4 + sdis3) + 60, 15)
-            ggb.DrawString(d1, fnt, Brushes.Black, (sdis4 + sdis3) + 90, 23)
+            ggb.DrawString(d1, fntm, Brushes.Black, (sdis4 + sdis3) + 90, 23)
         Else
             If fa1 = 0 Then
                 sdis1 = 0
             Else
                 sdis1 = f1.Length * 30
-                ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
+                ggb.DrawString(f1, fntm, Brushes.Black, sdis4, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, (sdis4 + sdis1), 15)
             End If
-            ggb.DrawString(b1, fnt, Brushes.Black, ((sdis4 + sdis1) + 30), 23)
+            ggb.DrawString(b1, fntm, Brushes.Black, ((sdis4 + sdis1) + 30), 23)
             sdis2 = b1.Length * 30
-            ggb.DrawString("=", fnt, Brushes.Black, ((sdis4 + sdis1) + sdis2) + 30, 23)
+            ggb.DrawString("=", fntm, Brushes.Black, ((sdis4 + sdis1) + sdis2) + 30, 23)
             sdis3 = f2.Length * 30
-            ggb.DrawString(f2, fnt, Brushes.Black, ((sdis4 + sdis1) + sdis2) + 60, 23)
+            ggb.DrawString(f2, fntm, Brushes.Black, ((sdis4 + sdis1) + sdis2) + 60, 23)
             ggb.DrawString("x", fnmoji, Brushes.Black, (((sdis4 + sdis1) + sdis2) + sdis3) + 60, 15)
-            ggb.DrawString(d1, fnt, Brushes.Black, (((sdis4 + sdis1) + sdis2) + sdis3) + 90, 23)
+            ggb.DrawString(d1, fntm, Brushes.Black, (((sdis4 + sdis1) + sdis2) + sdis3) + 90, 23)
         End If
-        ggc.DrawImage(bunvas, 0, 5, 400, 250)
+        m2.DrawImage(bunvas, 0, 5, 400, 250)
         ' This is the denominator of the expected answer. It is set to 1 here, so every solution
         ' generated is an integer.
         kota3 = 1
 
-        PictureBox1.Image = canvas2
-        bm.Dispose()
-        g.Dispose()
-        fnt.Dispose()
-        fnmoji2.Dispose()
-        canvas.Dispose()
-        ggc.Dispose()
-        buntpen.Dispose()
+        PictureBox1.Image = me2
+        mgbase.Dispose()
+        gbase.Dispose()
+        fntm.Dispose()
+        fnmojim.Dispose()
+        me1.Dispose()
+        m2.Dispose()
+        pen1.Dispose()
         TextBox1.Text = kota1
         TextBox2.Text = kota3
         TextBox4.Text = da1 / fa1
@@ -374,7 +374,7 @@ Public Class Form21
         TextBox5.Focus()
         Call kaitomae()
         ' monde copies PictureBox1.Image into the record slot for monsu, so it must run after
-        ' canvas2 is assigned above. monde does not advance monsu; the slot is drawn over again
+        ' me2 is assigned above. monde does not advance monsu; the slot is drawn over again
         ' when the answer is marked.
         Call monde()
         Me.BringToFront()

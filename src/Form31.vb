@@ -147,22 +147,22 @@ Public Class Form31
         uekai = 1
         uekaib = 1
 
-        Dim canvas As New Bitmap(800, 100)
-        Dim g As Graphics = Graphics.FromImage(canvas)
+        Dim mgbase As New Bitmap(800, 100)
+        Dim gbase As Graphics = Graphics.FromImage(mgbase)
 
-        g.FillRectangle(Brushes.White, 0, 0, 800, 114)
-        Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmojib As New Font("Times New Roman", 40, FontStyle.Bold)
+        gbase.FillRectangle(Brushes.White, 0, 0, 800, 114)
+        Dim fntm As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmojim As New Font("Times New Roman", 40, FontStyle.Bold)
 
-        PictureBox1.Image = canvas
+        PictureBox1.Image = mgbase
 
-        Dim pi As New Bitmap(PictureBox1.Image)
-        Dim pib As New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim gpi As Graphics = Graphics.FromImage(pib)
-        gpi.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        gpi.DrawImage(pi, 0, 0, 420, 370)
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim me2 As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim m2 As Graphics = Graphics.FromImage(me2)
+        m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        m2.DrawImage(me1, 0, 0, 420, 370)
 
-        Dim p As New Pen(Color.Black, 5)
+        Dim pen1 As New Pen(Color.Black, 5)
         Dim rnd As New Random
 
         If rnd.Next(0, 4) < 2 Then
@@ -268,12 +268,12 @@ Public Class Form31
         ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
         ' When both left terms vanish, the left side is drawn as the single character "0".
         If fa1 = 0 And ba1 = 0 Then
-            ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+            ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
             sdis3 = f2.Length * 30
-            ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
+            ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + 60, 23)
             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
 
-            ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
+            ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis3 + 90, 23)
             GoTo mondai123454321
         End If
 
@@ -283,30 +283,30 @@ Public Class Form31
             GoTo mondai1
         End If
         sdis1 = f1.Length * 30
-        ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
+        ggb.DrawString(f1, fntm, Brushes.Black, sdis4, 23)
         ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
 mondai1:
-        ggb.DrawString(b1, fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+        ggb.DrawString(b1, fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
         sdis2 = b1.Length * 30
-        ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
+        ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
 
         sdis3 = f2.Length * 30
-        ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+        ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
         ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 60, 15)
 
-        ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
+        ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
 
 mondai123454321:
-        gpi.DrawImage(bunvas, 0, 5, 400, 250)
+        m2.DrawImage(bunvas, 0, 5, 400, 250)
         kota3 = 1
-        PictureBox1.Image = pib
-        canvas.Dispose()
-        g.Dispose()
-        fnt.Dispose()
-        fnmojib.Dispose()
-        pi.Dispose()
-        gpi.Dispose()
-        p.Dispose()
+        PictureBox1.Image = me2
+        mgbase.Dispose()
+        gbase.Dispose()
+        fntm.Dispose()
+        fnmojim.Dispose()
+        me1.Dispose()
+        m2.Dispose()
+        pen1.Dispose()
         ' The hidden boxes hold the root, a denominator of 1, and da1/fa1, all written as text.
         TextBox1.Text = kota1
         TextBox2.Text = kota3

@@ -179,43 +179,43 @@ Public Class Form41
             PictureBox1.BringToFront()
             uekai = 1
             uekaib = 1
-            Dim bd As Bitmap = New Bitmap(800, 100)
-            Dim gd As Graphics = Graphics.FromImage(bd)
-            gd.FillRectangle(Brushes.White, 0, 0, 800, 114)
-            Dim fnt As Font = New Font("ＭＳ Ｐゴシック", 40)
-            Dim fnmoji2 As Font = New Font("Times New Roman", 40, FontStyle.Bold)
-            PictureBox1.Image = bd
-            Dim ba As Bitmap = New Bitmap(PictureBox1.Image)
-            Dim bc As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
-            Dim gc As Graphics = Graphics.FromImage(bc)
-            gc.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-            gc.DrawImage(ba, 0, 0, 420, 370)
-            Dim pen As Pen = New Pen(Color.Black, 5)
-            Dim rndf As New Random
-            If rndf.Next(0, 4) < 2 Then
-                fa1 = rndf.Next(0, 10)
+            Dim mgbase As Bitmap = New Bitmap(800, 100)
+            Dim gbase As Graphics = Graphics.FromImage(mgbase)
+            gbase.FillRectangle(Brushes.White, 0, 0, 800, 114)
+            Dim fntm As Font = New Font("ＭＳ Ｐゴシック", 40)
+            Dim fnmojim As Font = New Font("Times New Roman", 40, FontStyle.Bold)
+            PictureBox1.Image = mgbase
+            Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+            Dim me2 As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+            Dim m2 As Graphics = Graphics.FromImage(me2)
+            m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+            m2.DrawImage(me1, 0, 0, 420, 370)
+            Dim pen1 As Pen = New Pen(Color.Black, 5)
+            Dim rnd As New Random
+            If rnd.Next(0, 4) < 2 Then
+                fa1 = rnd.Next(0, 10)
             Else
-                fa1 = rndf.Next(1, 10) * -1
+                fa1 = rnd.Next(1, 10) * -1
             End If
-            If rndf.Next(0, 4) < 2 Then
-                fa2 = rndf.Next(1, 10)
+            If rnd.Next(0, 4) < 2 Then
+                fa2 = rnd.Next(1, 10)
             Else
-                fa2 = rndf.Next(1, 10) * -1
+                fa2 = rnd.Next(1, 10) * -1
             End If
             ' If both x coefficients were equal, x would cancel and kota3 below would be zero;
             ' bumping fa1 keeps fa1 - fa2 nonzero.
             If fa1 = fa2 Then
                 fa1 += 1
             End If
-            If rndf.Next(0, 4) < 2 Then
-                ba1 = rndf.Next(1, 10)
+            If rnd.Next(0, 4) < 2 Then
+                ba1 = rnd.Next(1, 10)
             Else
-                ba1 = rndf.Next(1, 10) * -1
+                ba1 = rnd.Next(1, 10) * -1
             End If
-            If rndf.Next(0, 4) < 2 Then
-                da1 = rndf.Next(0, 10)
+            If rnd.Next(0, 4) < 2 Then
+                da1 = rnd.Next(0, 10)
             Else
-                da1 = rndf.Next(1, 10) * -1
+                da1 = rnd.Next(1, 10) * -1
             End If
             yaku = 1
             For i As Integer = 1 To 100
@@ -296,36 +296,36 @@ Public Class Form41
             sdis4 = 30
             ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
             If fa1 = 0 And ba1 = 0 Then
-                ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+                ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
                 sdis3 = f2.Length * 30
-                ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
+                ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + 60, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
-                ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
+                ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis3 + 90, 23)
             Else
                 If fa1 = 0 Then
                     sdis1 = 0
                 Else
                     sdis1 = f1.Length * 30
-                    ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
+                    ggb.DrawString(f1, fntm, Brushes.Black, sdis4, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                 End If
-                ggb.DrawString(b1, fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                ggb.DrawString(b1, fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                 sdis2 = b1.Length * 30
-                ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
+                ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
                 sdis3 = f2.Length * 30
-                ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+                ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 60, 15)
-                ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
+                ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
             End If
-            gc.DrawImage(bunvas, 0, 5, 400, 250)
-            PictureBox1.Image = bc
-            bd.Dispose()
-            gd.Dispose()
-            fnt.Dispose()
-            fnmoji2.Dispose()
-            ba.Dispose()
-            gc.Dispose()
-            pen.Dispose()
+            m2.DrawImage(bunvas, 0, 5, 400, 250)
+            PictureBox1.Image = me2
+            mgbase.Dispose()
+            gbase.Dispose()
+            fntm.Dispose()
+            fnmojim.Dispose()
+            me1.Dispose()
+            m2.Dispose()
+            pen1.Dispose()
             ' The hidden boxes hold the numerator, denominator and decimal value of the answer.
             TextBox1.Text = kota1
             TextBox2.Text = kota3

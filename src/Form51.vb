@@ -230,41 +230,41 @@ Public Class Form51
         uekai = 1
         uekaib = 1
 
-        Dim mga As New Bitmap(800, 100)
+        Dim mgbase As New Bitmap(800, 100)
         g.FillRectangle(Brushes.White, 0, 0, 800, 114)
 
-        Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fntm As New Font("ＭＳ Ｐゴシック", 40)
 
-        Dim fnmoji As New Font("Times New Roman", 40, FontStyle.Bold)
+        Dim fnmojim As New Font("Times New Roman", 40, FontStyle.Bold)
 
-        PictureBox1.Image = mga
+        PictureBox1.Image = mgbase
 
-        Dim d As New Bitmap(PictureBox1.Image)
+        Dim me1 As New Bitmap(PictureBox1.Image)
 
-        Dim b As New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim gg As Graphics = Graphics.FromImage(b)
+        Dim me2 As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim m2 As Graphics = Graphics.FromImage(me2)
 
-        gg.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
-        gg.DrawImage(d, 0, 0, 420, 370)
+        m2.DrawImage(me1, 0, 0, 420, 370)
 
 
-        Dim pen As New Pen(Color.Black, 5)
+        Dim pen1 As New Pen(Color.Black, 5)
 
-        Dim r1 As New Random()
+        Dim rnd As New Random()
         ' Each sign is picked with even odds. fa1 is a nonzero multiple of 6 up to 72 in size, and
         ' fa2 a multiple of 3 up to 45.
-        If r1.Next(0, 4) < 2 Then
-            fa1 = r1.Next(1, 13) * 6
+        If rnd.Next(0, 4) < 2 Then
+            fa1 = rnd.Next(1, 13) * 6
         Else
-            fa1 = (r1.Next(1, 13) * -6)
+            fa1 = (rnd.Next(1, 13) * -6)
 
         End If
 
-        If r1.Next(0, 4) < 2 Then
-            fa2 = r1.Next(1, 16) * 3
+        If rnd.Next(0, 4) < 2 Then
+            fa2 = rnd.Next(1, 16) * 3
         Else
-            fa2 = (r1.Next(1, 16) * -3)
+            fa2 = (rnd.Next(1, 16) * -3)
 
         End If
 
@@ -273,38 +273,38 @@ Public Class Form51
             fa1 = fa1 + 1
         End If
 
-        If r1.Next(0, 4) < 2 Then
-            ba1 = r1.Next(1, 10) * 9
+        If rnd.Next(0, 4) < 2 Then
+            ba1 = rnd.Next(1, 10) * 9
         Else
-            ba1 = r1.Next(1, 10) * -9
+            ba1 = rnd.Next(1, 10) * -9
         End If
 
-        If r1.Next(0, 4) < 2 Then
-            da1 = r1.Next(1, 10) * 6
+        If rnd.Next(0, 4) < 2 Then
+            da1 = rnd.Next(1, 10) * 6
         Else
-            da1 = r1.Next(1, 10) * -6
+            da1 = rnd.Next(1, 10) * -6
 
         End If
 
         ' In one case in three the right-hand constant is dropped and ba1 is redrawn as a multiple
         ' of 4. Otherwise ba1 is zeroed half the time.
-        If r1.Next(0, 6) < 2 Then
+        If rnd.Next(0, 6) < 2 Then
             da1 = 0
-            If r1.Next(0, 4) < 2 Then
-                ba1 = r1.Next(1, 16) * 4
+            If rnd.Next(0, 4) < 2 Then
+                ba1 = rnd.Next(1, 16) * 4
             Else
-                ba1 = r1.Next(1, 16) * -4
+                ba1 = rnd.Next(1, 16) * -4
 
             End If
 
         Else
-            If r1.Next(0, 4) < 2 Then
+            If rnd.Next(0, 4) < 2 Then
                 ba1 = 0
             Else
-                If r1.Next(0, 4) < 2 Then
-                    ba1 = r1.Next(1, 10) * 9
+                If rnd.Next(0, 4) < 2 Then
+                    ba1 = rnd.Next(1, 10) * 9
                 Else
-                    ba1 = r1.Next(1, 10) * -9
+                    ba1 = rnd.Next(1, 10) * -9
 
                 End If
 
@@ -446,7 +446,7 @@ Public Class Form51
         End If
 
         ' The right side starts 35 px past this point to clear the "=".
-        ggb.DrawString("=", fnt, Brushes.Black, sdis1 + sdis2, 23)
+        ggb.DrawString("=", fntm, Brushes.Black, sdis1 + sdis2, 23)
 
         sdis3 = bun(sdis1 + sdis2 + 35, 0, fa2u, fa2s, 1, "x")
 
@@ -504,16 +504,16 @@ Public Class Form51
             d1 = ""
         End If
 
-        gg.DrawImage(bunvas, 0, 5, 400, 250)
+        m2.DrawImage(bunvas, 0, 5, 400, 250)
 
 
-        PictureBox1.Image = b
-        mga.Dispose()
-        fnt.Dispose()
-        fnmoji.Dispose()
-        d.Dispose()
-        gg.Dispose()
-        pen.Dispose()
+        PictureBox1.Image = me2
+        mgbase.Dispose()
+        fntm.Dispose()
+        fnmojim.Dispose()
+        me1.Dispose()
+        m2.Dispose()
+        pen1.Dispose()
 
 
         TextBox1.Text = kota1

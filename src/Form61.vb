@@ -173,112 +173,109 @@ Public Class Form61
             ' Temporary value only; uekai is set back to 3 below.
             uekai = 1
             uekaib = 1
-            ' This local mgaa hides the field of the same name. Me.g on the next line still draws
-            ' on the field bitmap, not on this one.
-            Dim mgaa As Bitmap = New Bitmap(800, 100)
+            ' Me.g on the next line draws on the field bitmap mgaa, not on this one.
+            Dim mgbase As Bitmap = New Bitmap(800, 100)
             Me.g.FillRectangle(Brushes.White, 0, 0, 800, 114)
-            Dim fnt As Font = New Font("ＭＳ Ｐゴシック", 40.0F)
-            Dim fnmojib As Font = New Font("Times New Roman", 40.0F, Drawing.FontStyle.Bold)
+            Dim fntm As Font = New Font("ＭＳ Ｐゴシック", 40.0F)
+            Dim fnmojim As Font = New Font("Times New Roman", 40.0F, Drawing.FontStyle.Bold)
 
-            PictureBox1.Image = mgaa
-            Dim mg As Bitmap = New Bitmap(PictureBox1.Image)
-            Dim mgg As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
-            ' From here to the end of the block, g is this local Graphics over mgg, not the field
-            ' g.
-            Dim g As Graphics = Graphics.FromImage(mgg)
+            PictureBox1.Image = mgbase
+            Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+            Dim me2 As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+            Dim m2 As Graphics = Graphics.FromImage(me2)
 
 
-            g.InterpolationMode = InterpolationMode.HighQualityBicubic
+            m2.InterpolationMode = InterpolationMode.HighQualityBicubic
 
-            g.DrawImage(mg, 0, 0, 420, 370)
-            Dim pand As Pen = New Pen(Color.Black, 5)
-            Dim rndom As Random = New Random()
+            m2.DrawImage(me1, 0, 0, 420, 370)
+            Dim pen1 As Pen = New Pen(Color.Black, 5)
+            Dim rnd As Random = New Random()
             ' mt 10 gives one-decimal-place coefficients and mt 100 gives two.
-            If rndom.Next(0, 4) < 2 Then
+            If rnd.Next(0, 4) < 2 Then
                 mt = 10
-                If rndom.Next(0, 4) < 2 Then
+                If rnd.Next(0, 4) < 2 Then
                     ' Only the positive branch can give fa1 = 0, which leaves the left side
                     ' without an x term.
-                    fa1 = rndom.Next(0, 13) * 6
+                    fa1 = rnd.Next(0, 13) * 6
                 Else
-                    fa1 = rndom.Next(1, 13) * -6
+                    fa1 = rnd.Next(1, 13) * -6
                 End If
-                If rndom.Next(0, 4) < 2 Then
-                    fa2 = rndom.Next(1, 16) * 3
+                If rnd.Next(0, 4) < 2 Then
+                    fa2 = rnd.Next(1, 16) * 3
                 Else
-                    fa2 = rndom.Next(1, 16) * -3
+                    fa2 = rnd.Next(1, 16) * -3
                 End If
                 ' Keeps fa1 - fa2 nonzero, so kota3 below is never zero and the equation always
                 ' has exactly one solution.
                 If fa1 = fa2 Then fa1 = fa1 + 1
-                If rndom.Next(0, 4) < 2 Then
-                    ba1 = rndom.Next(1, 10) * 9
+                If rnd.Next(0, 4) < 2 Then
+                    ba1 = rnd.Next(1, 10) * 9
                 Else
-                    ba1 = rndom.Next(1, 10) * -9
+                    ba1 = rnd.Next(1, 10) * -9
                 End If
-                If rndom.Next(0, 4) < 2 Then
-                    da1 = rndom.Next(0, 10) * 6
+                If rnd.Next(0, 4) < 2 Then
+                    da1 = rnd.Next(0, 10) * 6
                 Else
-                    da1 = rndom.Next(1, 10) * -6
+                    da1 = rnd.Next(1, 10) * -6
                 End If
                 ' In about one problem in three the right-hand constant is dropped and the left
                 ' one is kept. Otherwise the left constant is dropped half the time.
-                If rndom.Next(0, 6) < 2 Then
+                If rnd.Next(0, 6) < 2 Then
                     da1 = 0
-                    If rndom.Next(0, 4) < 2 Then
-                        ba1 = rndom.Next(1, 16) * 4
+                    If rnd.Next(0, 4) < 2 Then
+                        ba1 = rnd.Next(1, 16) * 4
                     Else
-                        ba1 = rndom.Next(1, 16) * -4
+                        ba1 = rnd.Next(1, 16) * -4
                     End If
                 Else
-                    If rndom.Next(0, 4) < 2 Then
+                    If rnd.Next(0, 4) < 2 Then
                         ba1 = 0
                     Else
-                        If rndom.Next(0, 4) < 2 Then
-                            ba1 = rndom.Next(1, 10) * 9
+                        If rnd.Next(0, 4) < 2 Then
+                            ba1 = rnd.Next(1, 10) * 9
                         Else
-                            ba1 = rndom.Next(1, 10) * -9
+                            ba1 = rnd.Next(1, 10) * -9
                         End If
                     End If
                 End If
             Else
                 mt = 100
-                If rndom.Next(0, 4) < 2 Then
-                    fa1 = rndom.Next(0, 13) * 10
+                If rnd.Next(0, 4) < 2 Then
+                    fa1 = rnd.Next(0, 13) * 10
                 Else
-                    fa1 = rndom.Next(1, 13) * -10
+                    fa1 = rnd.Next(1, 13) * -10
                 End If
-                If rndom.Next(0, 4) < 2 Then
-                    fa2 = rndom.Next(1, 16) * 3
+                If rnd.Next(0, 4) < 2 Then
+                    fa2 = rnd.Next(1, 16) * 3
                 Else
-                    fa2 = rndom.Next(1, 16) * -3
+                    fa2 = rnd.Next(1, 16) * -3
                 End If
                 If fa1 = fa2 Then fa1 = fa1 + 1
-                If rndom.Next(0, 4) < 2 Then
-                    ba1 = rndom.Next(1, 25) * 4
+                If rnd.Next(0, 4) < 2 Then
+                    ba1 = rnd.Next(1, 25) * 4
                 Else
-                    ba1 = rndom.Next(1, 25) * -4
+                    ba1 = rnd.Next(1, 25) * -4
                 End If
-                If rndom.Next(0, 4) < 2 Then
-                    da1 = rndom.Next(0, 50) * 2
+                If rnd.Next(0, 4) < 2 Then
+                    da1 = rnd.Next(0, 50) * 2
                 Else
-                    da1 = rndom.Next(1, 50) * -2
+                    da1 = rnd.Next(1, 50) * -2
                 End If
-                If rndom.Next(0, 6) < 2 Then
+                If rnd.Next(0, 6) < 2 Then
                     da1 = 0
-                    If rndom.Next(0, 4) < 2 Then
-                        ba1 = rndom.Next(1, 16) * 10
+                    If rnd.Next(0, 4) < 2 Then
+                        ba1 = rnd.Next(1, 16) * 10
                     Else
-                        ba1 = rndom.Next(1, 16) * -10
+                        ba1 = rnd.Next(1, 16) * -10
                     End If
                 Else
-                    If rndom.Next(0, 4) < 2 Then
+                    If rnd.Next(0, 4) < 2 Then
                         ba1 = 0
                     Else
-                        If rndom.Next(0, 4) < 2 Then
-                            ba1 = rndom.Next(1, 20) * 10
+                        If rnd.Next(0, 4) < 2 Then
+                            ba1 = rnd.Next(1, 20) * 10
                         Else
-                            ba1 = rndom.Next(1, 20) * -10
+                            ba1 = rnd.Next(1, 20) * -10
                         End If
                     End If
                 End If
@@ -365,7 +362,7 @@ Public Class Form61
             ' Both left terms are zero, so the left side is drawn as "0=" and the right side
             ' starts 60 pixels in.
             If fa1 = 0 And ba1 = 0 Then
-                ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+                ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
                 ' Width is about 30 pixels per character, less 20 when the text contains a narrow
                 ' decimal point. For example, 1.2 takes 3 * 30 - 20 = 70.
                 If fa2 Mod mt = 0 Then
@@ -373,16 +370,16 @@ Public Class Form61
                 Else
                     sdis3 = (fa2 / mt).ToString().Length * 30 - 20
                 End If
-                ggb.DrawString((fa2 / mt).ToString(), fnt, Brushes.Black, sdis4 + 60, 23)
+                ggb.DrawString((fa2 / mt).ToString(), fntm, Brushes.Black, sdis4 + 60, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
                 If da1 = 0 Then
 
                 Else
                     If da1 > 0 Then
-                        ggb.DrawString("+" & (da1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
+                        ggb.DrawString("+" & (da1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis3 + 90, 23)
 
                     Else
-                        ggb.DrawString((da1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
+                        ggb.DrawString((da1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis3 + 90, 23)
 
                     End If
                 End If
@@ -398,16 +395,16 @@ Public Class Form61
                             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                         ElseIf fa1 * -1 = mt Then
                             sdis1 = 30
-                            ggb.DrawString("-", fnt, Brushes.Black, sdis4, 23)
+                            ggb.DrawString("-", fntm, Brushes.Black, sdis4, 23)
                             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                         Else
                             sdis1 = (fa1 / mt).ToString().Length * 30
-                            ggb.DrawString((fa1 / mt).ToString(), fnt, Brushes.Black, sdis4, 23)
+                            ggb.DrawString((fa1 / mt).ToString(), fntm, Brushes.Black, sdis4, 23)
                             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                         End If
                     Else
                         sdis1 = (fa1 / mt).ToString().Length * 30 - 20
-                        ggb.DrawString((fa1 / mt).ToString(), fnt, Brushes.Black, sdis4, 23)
+                        ggb.DrawString((fa1 / mt).ToString(), fntm, Brushes.Black, sdis4, 23)
                         ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                     End If
 
@@ -420,7 +417,7 @@ Public Class Form61
                     ' it.
                     If fa1 = 0 Then
                         If ba1 > 0 Then
-                            ggb.DrawString((ba1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                            ggb.DrawString((ba1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                             If ba1 Mod mt = 0 Then
                                 sdis2 = (ba1 / mt).ToString().Length * 30
                             Else
@@ -428,7 +425,7 @@ Public Class Form61
                             End If
 
                         Else
-                            ggb.DrawString((ba1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                            ggb.DrawString((ba1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                             If ba1 Mod mt = 0 Then
                                 sdis2 = (ba1 / mt).ToString().Length * 30
                             Else
@@ -438,7 +435,7 @@ Public Class Form61
                         End If
                     Else
                         If ba1 > 0 Then
-                            ggb.DrawString("+" & (ba1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                            ggb.DrawString("+" & (ba1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                             If ba1 Mod mt = 0 Then
                                 sdis2 = ("+" & (ba1 / mt)).Length * 30
                             Else
@@ -446,7 +443,7 @@ Public Class Form61
                             End If
 
                         Else
-                            ggb.DrawString((ba1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                            ggb.DrawString((ba1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                             If ba1 Mod mt = 0 Then
                                 sdis2 = (ba1 / mt).ToString().Length * 30
                             Else
@@ -459,7 +456,7 @@ Public Class Form61
                 End If
                 ' The "=" follows the widths of both left terms, and the right side starts 30
                 ' pixels after it.
-                ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
+                ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
                 If fa2 Mod mt = 0 Then
                     If fa2 = mt Then
                         sdis3 = 0
@@ -468,20 +465,20 @@ Public Class Form61
                     Else
                         If fa2 * -1 = mt Then
                             sdis3 = 30
-                            ggb.DrawString("-", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+                            ggb.DrawString("-", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
 
                             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 60, 15)
 
                         Else
                             sdis3 = (fa2 / mt).ToString().Length * 30
-                            ggb.DrawString((fa2 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+                            ggb.DrawString((fa2 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
                             ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 60, 15)
 
                         End If
                     End If
                 Else
                     sdis3 = (fa2 / mt).ToString().Length * 30 - 20
-                    ggb.DrawString((fa2 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+                    ggb.DrawString((fa2 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 60, 15)
 
                 End If
@@ -489,25 +486,25 @@ Public Class Form61
 
                 Else
                     If da1 > 0 Then
-                        ggb.DrawString("+" & (da1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
+                        ggb.DrawString("+" & (da1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
 
                     Else
-                        ggb.DrawString((da1 / mt).ToString(), fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
+                        ggb.DrawString((da1 / mt).ToString(), fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 90, 23)
 
                     End If
                 End If
 
             End If
             ' The 650-wide layout is squeezed into 400 pixels of width.
-            g.DrawImage(bunvas, 0, 5, 400, 250)
+            m2.DrawImage(bunvas, 0, 5, 400, 250)
 
-            PictureBox1.Image = mgg
-            mgaa.Dispose()
-            fnt.Dispose()
-            fnmojib.Dispose()
-            mg.Dispose()
-            g.Dispose()
-            pand.Dispose()
+            PictureBox1.Image = me2
+            mgbase.Dispose()
+            fntm.Dispose()
+            fnmojim.Dispose()
+            me1.Dispose()
+            m2.Dispose()
+            pen1.Dispose()
 
             ' These boxes are hidden at load; they only hold the answer parts and the scale.
             TextBox1.Text = kota1

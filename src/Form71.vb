@@ -201,17 +201,17 @@ Public Class Form71
         ' uekai is 1 while the problem is built and is set back to 3 (integer entry) below.
         uekai = 1
         uekaib = 1
-        Dim mgaa As New Bitmap(800, 100)
+        Dim mgbase As New Bitmap(800, 100)
         g.FillRectangle(Brushes.White, 0, 0, 800, 114)
-        Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmojib As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
-        PictureBox1.Image = mgaa
-        Dim bbb As New Bitmap(PictureBox1.Image)
-        Dim mondai As New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim bbca As Graphics = Graphics.FromImage(mondai)
-        bbca.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        bbca.DrawImage(bbb, 0, 0, 420, 370)
-        Dim bunpen As New Pen(Color.Black, 5)
+        Dim fntm As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmojim As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
+        PictureBox1.Image = mgbase
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim me2 As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim m2 As Graphics = Graphics.FromImage(me2)
+        m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        m2.DrawImage(me1, 0, 0, 420, 370)
+        Dim pen1 As New Pen(Color.Black, 5)
 
         Dim rnd As New Random()
         moncase = rnd.Next(0, 3)
@@ -448,83 +448,83 @@ Public Class Form71
             f2u = "-"
         End If
 
-        ' Positions assume about 30 px per character of fnt. The italic "x" is drawn at y 15,
+        ' Positions assume about 30 px per character of fntm. The italic "x" is drawn at y 15,
         ' against y 23 for the other text.
         Select Case (moncase)
             Case 0
                 sdis4 = 30
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
                 If fa1 = 0 And ba1 = 0 Then
-                    ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+                    ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
                     sdis3 = f2.Length * 30
-                    ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
+                    ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + 60, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
-                    ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 90, 23)
+                    ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis3 + 90, 23)
                 Else
                     If fa1 = 0 Then
                         sdis1 = 0
                     Else
                         sdis1 = f1.Length * 30
-                        ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
+                        ggb.DrawString(f1, fntm, Brushes.Black, sdis4, 23)
                         ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
                     End If
-                    ggb.DrawString(b1, fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                    ggb.DrawString(b1, fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                     sdis2 = b1.Length * 30
-                    ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
+                    ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 30, 23)
                     sdis3 = f2.Length * 30
-                    ggb.DrawString(f2 + "(", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
+                    ggb.DrawString(f2 + "(", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 78, 15)
-                    ggb.DrawString(d2 + ")", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 108, 23)
+                    ggb.DrawString(d2 + ")", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 108, 23)
 
                 End If
             Case 1
                 sdis4 = 30
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
                 If fa1 = 0 And ba1 = 0 Then
-                    ggb.DrawString("0=", fnt, Brushes.Black, sdis4, 23)
+                    ggb.DrawString("0=", fntm, Brushes.Black, sdis4, 23)
                     sdis3 = f2.Length * 30
-                    ggb.DrawString(f2, fnt, Brushes.Black, sdis4 + 60, 23)
+                    ggb.DrawString(f2, fntm, Brushes.Black, sdis4 + 60, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis3 + 60, 15)
-                    ggb.DrawString(d1, fnt, Brushes.Black, sdis4 + sdis3 + 85, 23)
+                    ggb.DrawString(d1, fntm, Brushes.Black, sdis4 + sdis3 + 85, 23)
                 Else
                     If fa1 = 0 Then
                     Else
                         sdis1 = f1.Length * 30
-                        ggb.DrawString(f1 + "(", fnt, Brushes.Black, sdis4, 23)
+                        ggb.DrawString(f1 + "(", fntm, Brushes.Black, sdis4, 23)
                         ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + 18, 15)
                     End If
-                    ggb.DrawString(b2 + ")", fnt, Brushes.Black, sdis4 + sdis1 + 30 + 18, 23)
+                    ggb.DrawString(b2 + ")", fntm, Brushes.Black, sdis4 + sdis1 + 30 + 18, 23)
                     sdis2 = b2.Length * 30
-                    ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 30 + 40, 23)
+                    ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 30 + 40, 23)
                     sdis3 = f2.Length * 30
-                    ggb.DrawString(f2 + "(", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 60 + 40, 23)
+                    ggb.DrawString(f2 + "(", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 60 + 40, 23)
                     ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 78 + 36, 15)
-                    ggb.DrawString(d2 + ")", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 108 + 40, 23)
+                    ggb.DrawString(d2 + ")", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 108 + 40, 23)
                 End If
             Case 2
                 sdis4 = 10
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
                 sdis1 = f1.Length * 30
-                ggb.DrawString(f1, fnt, Brushes.Black, sdis4, 23)
+                ggb.DrawString(f1, fntm, Brushes.Black, sdis4, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1, 15)
-                ggb.DrawString(d2 + "(" + f2u, fnt, Brushes.Black, sdis4 + sdis1 + 30, 23)
+                ggb.DrawString(d2 + "(" + f2u, fntm, Brushes.Black, sdis4 + sdis1 + 30, 23)
                 sdis2 = (d2 + "(" + f2u).Length * 30
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis4 + sdis1 + sdis2 + 10, 15)
-                ggb.DrawString(b2 + ")", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + 40, 23)
+                ggb.DrawString(b2 + ")", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + 40, 23)
                 sdis3 = b2.Length * 30
-                ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 40 + 18, 23)
-                ggb.DrawString(da1.ToString, fnt, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 70 + 18, 23)
+                ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 40 + 18, 23)
+                ggb.DrawString(da1.ToString, fntm, Brushes.Black, sdis4 + sdis1 + sdis2 + sdis3 + 70 + 18, 23)
         End Select
         ' Scaling bunvas to 400 px wide keeps the problem left of x 420. kurikaito paints the
         ' answer and its right or wrong colour from there.
-        bbca.DrawImage(bunvas, 0, 5, 400, 250)
-        PictureBox1.Image = mondai
-        mgaa.Dispose()
-        fnt.Dispose()
-        fnmojib.Dispose()
-        bbb.Dispose()
-        bbca.Dispose()
-        bunpen.Dispose()
+        m2.DrawImage(bunvas, 0, 5, 400, 250)
+        PictureBox1.Image = me2
+        mgbase.Dispose()
+        fntm.Dispose()
+        fnmojim.Dispose()
+        me1.Dispose()
+        m2.Dispose()
+        pen1.Dispose()
         ' The hidden boxes hold the reduced numerator, the denominator, mt and the decimal value
         ' of x.
         TextBox1.Text = kota1

@@ -230,18 +230,18 @@ Public Class Form81
 
       uekai = 1
       uekaib = 1
-      Dim mgg As Bitmap = New Bitmap(800, 100)
+      Dim mgbase As Bitmap = New Bitmap(800, 100)
       Me.g.FillRectangle(Brushes.White, 0, 0, 800, 114)
-      Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
-      Dim fnmoji As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
+      Dim fntm As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
+      Dim fnmojim As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold)
 
-      PictureBox1.Image = mgg
-      Dim a As Bitmap = New Bitmap(PictureBox1.Image)
-      Dim mg As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
-      Dim g As Graphics = Graphics.FromImage(mg)
-      g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-      g.DrawImage(a, 0, 0, 420, 370)
-      Dim p As Pen = New Pen(Color.Black, 5)
+      PictureBox1.Image = mgbase
+      Dim me1 As Bitmap = New Bitmap(PictureBox1.Image)
+      Dim me2 As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+      Dim m2 As Graphics = Graphics.FromImage(me2)
+      m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+      m2.DrawImage(me1, 0, 0, 420, 370)
+      Dim pen1 As Pen = New Pen(Color.Black, 5)
       Dim rnd As New Random
 
       ' moncase picks the equation form. Each coefficient is 1 to 9, made negative half the time.
@@ -519,7 +519,7 @@ Public Class Form81
 
           sdis2 = bun(sdis4 + sdis1, 0, ba1x, wa1y, 2, "0")
 
-          ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2, 23)
+          ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2, 23)
 
           yaku = 1
 
@@ -577,7 +577,7 @@ Public Class Form81
             sdis1 = bunsiki(sdis4, 0, st1, wa1x.ToString, -2)
           End If
 
-          ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1, 23)
+          ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1, 23)
 
           yaku = 1
 
@@ -641,7 +641,7 @@ Public Class Form81
           ' The sign of da2 picks + or − in front of the bracket.
           sdis2 = bunsiki(sdis4 + sdis1, 0, st2, wa2x.ToString, da2)
 
-          ggb.DrawString("=", fnt, Brushes.Black, sdis4 + sdis1 + sdis2, 23)
+          ggb.DrawString("=", fntm, Brushes.Black, sdis4 + sdis1 + sdis2, 23)
 
           yaku = 1
 
@@ -656,14 +656,14 @@ Public Class Form81
       End Select
 
       ' The 500-wide bunvas is drawn 400 wide, so the equation is narrowed to 80%.
-      g.DrawImage(bunvas, 0, 5, 400, 250)
-      PictureBox1.Image = mg
-      mgg.Dispose()
-      fnt.Dispose()
-      fnmoji.Dispose()
-      a.Dispose()
-      g.Dispose()
-      p.Dispose()
+      m2.DrawImage(bunvas, 0, 5, 400, 250)
+      PictureBox1.Image = me2
+      mgbase.Dispose()
+      fntm.Dispose()
+      fnmojim.Dispose()
+      me1.Dispose()
+      m2.Dispose()
+      pen1.Dispose()
 
       ' The hidden boxes get the reduced numerator, the denominator and the decimal value.
       TextBox1.Text = kota1

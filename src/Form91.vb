@@ -172,18 +172,18 @@ Public Class Form91
         uekaib = 1
 
 
-        Dim smondai As New Bitmap(800, 100)
-        Dim sg As Graphics = Graphics.FromImage(smondai)
-        sg.FillRectangle(Brushes.White, 0, 0, 800, 114)
-        Dim fnt As New Font("ＭＳ Ｐゴシック", 40)
-        Dim fnbold As New Font("Times New Roman", 40, FontStyle.Bold)
-        PictureBox1.Image = smondai
-        Dim bg As New Bitmap(PictureBox1.Image)
-        Dim mondai As New Bitmap(PictureBox1.Width, PictureBox1.Height)
-        Dim g As Graphics = Graphics.FromImage(mondai)
-        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        g.DrawImage(bg, 0, 0, 420, 370)
-        Dim penn As New Pen(Color.Black, 5)
+        Dim mgbase As New Bitmap(800, 100)
+        Dim gbase As Graphics = Graphics.FromImage(mgbase)
+        gbase.FillRectangle(Brushes.White, 0, 0, 800, 114)
+        Dim fntm As New Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmojim As New Font("Times New Roman", 40, FontStyle.Bold)
+        PictureBox1.Image = mgbase
+        Dim me1 As New Bitmap(PictureBox1.Image)
+        Dim me2 As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim m2 As Graphics = Graphics.FromImage(me2)
+        m2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+        m2.DrawImage(me1, 0, 0, 420, 370)
+        Dim pen1 As New Pen(Color.Black, 5)
         Dim rnd As New Random()
 
         ' Random.Next excludes its upper bound, so moncase is 0 to 3 and one of the four equation
@@ -219,16 +219,16 @@ Public Class Form91
                 sdis1 = 50
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis1, 15)
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + 30, 18)
-                ggb.DrawString(ba1.ToString, fnt, Brushes.Black, sdis1 + 60, 23)
+                ggb.DrawString(ba1.ToString, fntm, Brushes.Black, sdis1 + 60, 23)
                 ' Each digit is treated as 30 px wide at this font. For example, ba1 = 12 moves
                 ' the next part 60 px to the right.
                 sdis2 = ba1.ToString().Length * 30
-                ggb.DrawString("=" + da1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + 60, 23)
+                ggb.DrawString("=" + da1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + 60, 23)
                 sdis3 = da1.ToString().Length * 30
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2 + sdis3 + 90, 18)
-                ggb.DrawString(fa1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
+                ggb.DrawString(fa1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
 
-                g.DrawImage(bunvas, 0, 5, 400, 250)
+                m2.DrawImage(bunvas, 0, 5, 400, 250)
             ' Shape ba1 : fa1 = x : da1, so x = ba1 * da1 / fa1. Example: 5 : 4 = x : 6 gives
             ' 30/4, which reduces to 15/2.
             Case 1
@@ -266,16 +266,16 @@ Public Class Form91
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
 
                 sdis1 = 50
-                ggb.DrawString(ba1.ToString, fnt, Brushes.Black, sdis1, 23)
+                ggb.DrawString(ba1.ToString, fntm, Brushes.Black, sdis1, 23)
                 sdis2 = ba1.ToString().Length * 30
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2, 18)
-                ggb.DrawString(fa1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + 30, 23)
+                ggb.DrawString(fa1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + 30, 23)
                 sdis3 = fa1.ToString().Length * 30
-                ggb.DrawString("=", fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
+                ggb.DrawString("=", fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis1 + sdis2 + sdis3 + 60, 15)
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2 + sdis3 + 90, 18)
-                ggb.DrawString(da1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
-                g.DrawImage(bunvas, 0, 5, 400, 250)
+                ggb.DrawString(da1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
+                m2.DrawImage(bunvas, 0, 5, 400, 250)
             ' Shape da1u : da1s = ba1 : fa1 x, so x = da1s * ba1 / (da1u * fa1).
             Case 2
                 Do
@@ -321,18 +321,18 @@ Public Class Form91
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
 
                 sdis1 = 50
-                ggb.DrawString(da1u.ToString, fnt, Brushes.Black, sdis1, 23)
+                ggb.DrawString(da1u.ToString, fntm, Brushes.Black, sdis1, 23)
                 sdis2 = da1u.ToString().Length * 30
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2, 18)
-                ggb.DrawString(da1s.ToString, fnt, Brushes.Black, sdis1 + sdis2 + 30, 23)
+                ggb.DrawString(da1s.ToString, fntm, Brushes.Black, sdis1 + sdis2 + 30, 23)
                 sdis3 = da1s.ToString().Length * 30
-                ggb.DrawString("=" + ba1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
+                ggb.DrawString("=" + ba1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
                 sdis4 = ba1.ToString().Length * 30
 
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 60, 18)
-                ggb.DrawString(fa1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 90, 23)
+                ggb.DrawString(fa1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 90, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 120, 15)
-                g.DrawImage(bunvas, 0, 5, 400, 250)
+                m2.DrawImage(bunvas, 0, 5, 400, 250)
 
             ' Shape fa1 : ba1 = x : (da1 - x). Then fa1 * da1 = (fa1 + ba1) x. Example: 2 : 3 = x
             ' : (10 - x) gives x = 20 / 5 = 4.
@@ -379,32 +379,32 @@ Public Class Form91
                 ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
 
                 sdis1 = 30
-                ggb.DrawString(fa1.ToString, fnt, Brushes.Black, sdis1, 23)
+                ggb.DrawString(fa1.ToString, fntm, Brushes.Black, sdis1, 23)
                 sdis2 = fa1.ToString().Length * 30
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2, 18)
-                ggb.DrawString(ba1.ToString, fnt, Brushes.Black, sdis1 + sdis2 + 30, 23)
+                ggb.DrawString(ba1.ToString, fntm, Brushes.Black, sdis1 + sdis2 + 30, 23)
                 sdis3 = ba1.ToString().Length * 30
-                ggb.DrawString("=", fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
+                ggb.DrawString("=", fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 30, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis1 + sdis2 + sdis3 + 60, 15)
                 ggb.DrawString("：", fnt2, Brushes.Black, sdis1 + sdis2 + sdis3 + 90, 18)
 
-                ggb.DrawString("(" + da1.ToString + "-", fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
+                ggb.DrawString("(" + da1.ToString + "-", fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + 120, 23)
                 ' The extra 45 px leaves room for the "(" and "-" drawn before da1.
                 sdis4 = da1.ToString().Length * 30 + 45
                 ggb.DrawString("x", fnmoji, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 120, 15)
-                ggb.DrawString(")", fnt, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 150, 23)
-                g.DrawImage(bunvas, 0, 5, 400, 250)
+                ggb.DrawString(")", fntm, Brushes.Black, sdis1 + sdis2 + sdis3 + sdis4 + 150, 23)
+                m2.DrawImage(bunvas, 0, 5, 400, 250)
 
         End Select
 
-        PictureBox1.Image = mondai
-        smondai.Dispose()
-        sg.Dispose()
-        fnt.Dispose()
-        fnbold.Dispose()
-        bg.Dispose()
-        g.Dispose()
-        penn.Dispose()
+        PictureBox1.Image = me2
+        mgbase.Dispose()
+        gbase.Dispose()
+        fntm.Dispose()
+        fnmojim.Dispose()
+        me1.Dispose()
+        m2.Dispose()
+        pen1.Dispose()
 
         TextBox1.Text = kota1
         TextBox2.Text = kota3
