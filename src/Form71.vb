@@ -698,8 +698,8 @@ Public Class Form71
         Dim me3 As New Bitmap(PictureBox1.Image)
         Dim g2 As Graphics = Graphics.FromImage(me3)
         Dim pen1 As New Pen(Color.Black, 5)
-        Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
-        Dim fnmoji As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+        Dim fnt2 As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
+        Dim fnmoji2 As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
 
         If uekai = 2 Then
             ' An empty box leaves the score unchanged and brings Button2 back, so the problem can
@@ -776,10 +776,10 @@ Public Class Form71
 
         ' "/" gives a Double, so the rate can show many decimals, e.g. 66.666… for 2 of 3.
         Label10.Text = (Integer.Parse(Label8.Text) * 100 / Integer.Parse(Label6.Text)).ToString
-        g2.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-        g2.DrawString("=", fnt, Brushes.Black, 470, 28)
+        g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+        g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
         If uekai = 3 Then
-            g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+            g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
         End If
         If uekai = 2 And fukai = 1 Then
             Dim dtm7 As Integer = TextBox7.TextLength
@@ -789,45 +789,45 @@ Public Class Form71
             ' runs from 515 to 579.
             g2.DrawLine(pen1, 515, 54, 525 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + (27 * (dtm6 - dtm7)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
             End If
         End If
         ' With a sign, the sign is drawn at x 500 and the whole fraction moves 30 px right.
         If uekai = 2 And fukai = 2 Then
             Dim dtm7 As Integer = TextBox7.TextLength
             Dim dtm6 As Integer = TextBox6.TextLength
-            g2.DrawString("-", fnt, Brushes.Black, 500, 28)
+            g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
             g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
         If uekai = 2 And fukai = 3 Then
             Dim dtm7 As Integer = TextBox7.TextLength
             Dim dtm6 As Integer = TextBox6.TextLength
-            g2.DrawString("+", fnt, Brushes.Black, 500, 28)
+            g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
             g2.DrawLine(pen1, 545, 54, 555 + 27 * Math.Max(dtm7, dtm6), 54)
             If dtm7 > dtm6 Then
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + (27 * (dtm7 - dtm6)) / 2, 50)
             Else
-                g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
-                g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+                g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + (27 * (dtm6 - dtm7)) / 2, 3)
+                g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
             End If
         End If
 
         g2.Dispose()
         pen1.Dispose()
-        fnt.Dispose()
-        fnmoji.Dispose()
+        fnt2.Dispose()
+        fnmoji2.Dispose()
         PictureBox1.Image = me3
         PictureBox1.BringToFront()
         kaitohan = True

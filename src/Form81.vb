@@ -857,8 +857,8 @@ Public Class Form81
     Dim me3 As Bitmap = New Bitmap(PictureBox1.Image)
     Dim g2 As Graphics = Graphics.FromImage(me3)
     Dim pen1 As Pen = New Pen(Color.Black, 5)
-    Dim fnt As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
-    Dim fnmoji As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
+    Dim fnt2 As New System.Drawing.Font("ＭＳ Ｐゴシック", 40)
+    Dim fnmoji2 As New System.Drawing.Font("Times New Roman", 40, FontStyle.Bold Or FontStyle.Italic)
 
     If uekai = 2 Then
       If TextBox6.Text = "" Or TextBox7.Text = "" Then
@@ -932,11 +932,11 @@ Public Class Form81
     ' Percent correct, unrounded: 2 of 3 gives 66.666….
     Label10.Text = (Integer.Parse(Label8.Text) * 100) / Integer.Parse(Label6.Text)
 
-    g2.DrawString("x", fnmoji, Brushes.Black, 440, 19)
-    g2.DrawString("=", fnt, Brushes.Black, 470, 28)
+    g2.DrawString("x", fnmoji2, Brushes.Black, 440, 19)
+    g2.DrawString("=", fnt2, Brushes.Black, 470, 28)
 
     If uekai = 3 Then
-      g2.DrawString(TextBox5.Text, fnt, Brushes.Black, 500, 28)
+      g2.DrawString(TextBox5.Text, fnt2, Brushes.Black, 500, 28)
     End If
 
     ' The bar is 10 + 27 px per digit of the longer part, and the shorter part shifts by half the
@@ -946,11 +946,11 @@ Public Class Form81
       Dim n As Integer = TextBox6.TextLength
       g2.DrawLine(pen1, 515, 54, 515 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512, 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512, 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512 + ((27 * (m - n)) / 2), 50)
       Else
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 512 + ((27 * (n - m)) / 2), 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 512, 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 512 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 512, 50)
       End If
     End If
 
@@ -959,35 +959,35 @@ Public Class Form81
     If uekai = 2 And fukai = 2 Then
       Dim m As Integer = TextBox7.TextLength
       Dim n As Integer = TextBox6.TextLength
-      g2.DrawString("-", fnt, Brushes.Black, 500, 28)
+      g2.DrawString("-", fnt2, Brushes.Black, 500, 28)
       g2.DrawLine(pen1, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
       Else
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
       End If
     End If
 
     If uekai = 2 And fukai = 3 Then
       Dim m As Integer = TextBox7.TextLength
       Dim n As Integer = TextBox6.TextLength
-      g2.DrawString("+", fnt, Brushes.Black, 500, 28)
+      g2.DrawString("+", fnt2, Brushes.Black, 500, 28)
       g2.DrawLine(pen1, 545, 54, 545 + 10 + 27 * Math.Max(m, n), 54)
       If m > n Then
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542, 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542, 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542 + ((27 * (m - n)) / 2), 50)
       Else
-        g2.DrawString(TextBox7.Text, fnt, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
-        g2.DrawString(TextBox6.Text, fnt, Brushes.Black, 542, 50)
+        g2.DrawString(TextBox7.Text, fnt2, Brushes.Black, 542 + ((27 * (n - m)) / 2), 3)
+        g2.DrawString(TextBox6.Text, fnt2, Brushes.Black, 542, 50)
       End If
     End If
 
     g2.Dispose()
     pen1.Dispose()
-    fnt.Dispose()
-    fnmoji.Dispose()
+    fnt2.Dispose()
+    fnmoji2.Dispose()
     PictureBox1.Image = me3
     PictureBox1.BringToFront()
 
