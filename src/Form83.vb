@@ -76,7 +76,7 @@ Public Class Form83
         str4 = Form81.d2
         str6 = Form81.f2u
 
-        Dim kota1, kota3 As Integer
+        Dim haba1, haba2 As Integer
         Dim bunsi, bunbo As Integer
         bunsi = Form81.kota1
         bunbo = Form81.kota3
@@ -131,12 +131,12 @@ Public Class Form83
                     End If
 
                     ggb.DrawString(str3, fnt, Brushes.Black, n + k + 30, 23)
-                    kota1 = str3.Length * 30
-                    ggb.DrawString("=", fnt, Brushes.Black, n + k + kota1 + 30, 23)
+                    haba1 = str3.Length * 30
+                    ggb.DrawString("=", fnt, Brushes.Black, n + k + haba1 + 30, 23)
                     i = str5.Length * 30
-                    ggb.DrawString(str5 + "(", fnt, Brushes.Black, n + k + kota1 + 60, 23)
-                    ggb.DrawString("x", fnmoji, Brushes.Black, n + k + kota1 + i + 78, 15)
-                    ggb.DrawString(str4 + ")", fnt, Brushes.Black, n + k + kota1 + i + 108, 23)
+                    ggb.DrawString(str5 + "(", fnt, Brushes.Black, n + k + haba1 + 60, 23)
+                    ggb.DrawString("x", fnmoji, Brushes.Black, n + k + haba1 + i + 78, 15)
+                    ggb.DrawString(str4 + ")", fnt, Brushes.Black, n + k + haba1 + i + 108, 23)
                 End If
 
             Case 1
@@ -158,12 +158,12 @@ Public Class Form83
                     End If
 
                     ggb.DrawString(str7 + ")", fnt, Brushes.Black, n + k + 30 + 18, 23)
-                    kota1 = str7.Length * 30
-                    ggb.DrawString("=", fnt, Brushes.Black, n + k + kota1 + 30 + 40, 23)
+                    haba1 = str7.Length * 30
+                    ggb.DrawString("=", fnt, Brushes.Black, n + k + haba1 + 30 + 40, 23)
                     i = str5.Length * 30
-                    ggb.DrawString(str5 + "(", fnt, Brushes.Black, n + k + kota1 + 60 + 40, 23)
-                    ggb.DrawString("x", fnmoji, Brushes.Black, n + k + kota1 + i + 78 + 36, 15)
-                    ggb.DrawString(str4 + ")", fnt, Brushes.Black, n + k + kota1 + i + 108 + 40, 23)
+                    ggb.DrawString(str5 + "(", fnt, Brushes.Black, n + k + haba1 + 60 + 40, 23)
+                    ggb.DrawString("x", fnmoji, Brushes.Black, n + k + haba1 + i + 78 + 36, 15)
+                    ggb.DrawString(str4 + ")", fnt, Brushes.Black, n + k + haba1 + i + 108 + 40, 23)
                 End If
 
             Case 2
@@ -173,12 +173,12 @@ Public Class Form83
                 ggb.DrawString(str1, fnt, Brushes.Black, n, 23)
                 ggb.DrawString("x", fnmoji, Brushes.Black, n + k, 15)
                 ggb.DrawString(str4 + "(" + str6, fnt, Brushes.Black, n + k + 30, 23)
-                kota1 = (str4 + "(" + str6).Length * 30
-                ggb.DrawString("x", fnmoji, Brushes.Black, n + k + kota1 + 10, 15)
-                ggb.DrawString(str7 + ")", fnt, Brushes.Black, n + k + kota1 + 40, 23)
-                kota3 = str7.Length * 30
-                ggb.DrawString("=", fnt, Brushes.Black, n + k + kota1 + kota3 + 40 + 18, 23)
-                ggb.DrawString(da1.ToString, fnt, Brushes.Black, n + k + kota1 + kota3 + 70 + 18, 23)
+                haba1 = (str4 + "(" + str6).Length * 30
+                ggb.DrawString("x", fnmoji, Brushes.Black, n + k + haba1 + 10, 15)
+                ggb.DrawString(str7 + ")", fnt, Brushes.Black, n + k + haba1 + 40, 23)
+                haba2 = str7.Length * 30
+                ggb.DrawString("=", fnt, Brushes.Black, n + k + haba1 + haba2 + 40 + 18, 23)
+                ggb.DrawString(da1.ToString, fnt, Brushes.Black, n + k + haba1 + haba2 + 70 + 18, 23)
 
         End Select
 
@@ -202,20 +202,20 @@ Public Class Form83
             k = str1.Length * 30
             ggb.DrawString("=", fnt, Brushes.Black, n, 23)
 
-            kota1 = str3.Length * 30
-            ggb.DrawString(str3, fnt, Brushes.Black, n - kota1, 23)
+            haba1 = str3.Length * 30
+            ggb.DrawString(str3, fnt, Brushes.Black, n - haba1, 23)
 
-            ggb.DrawString("x", fnmoji, Brushes.Black, n - kota1 - 30, 15)
+            ggb.DrawString("x", fnmoji, Brushes.Black, n - haba1 - 30, 15)
             If fa2 * -1 > 0 Then
-                kota3 = ("+" + (fa2 * -1).ToString).Length * 30
-                ggb.DrawString("+" + (fa2 * -1).ToString, fnt, Brushes.Black, n - kota3 - kota1 - 30, 23)
+                haba2 = ("+" + (fa2 * -1).ToString).Length * 30
+                ggb.DrawString("+" + (fa2 * -1).ToString, fnt, Brushes.Black, n - haba2 - haba1 - 30, 23)
             Else
-                kota3 = (fa2 * -1).ToString.Length * 30
-                ggb.DrawString((fa2 * -1).ToString, fnt, Brushes.Black, n - kota3 - kota1 - 30, 23)
+                haba2 = (fa2 * -1).ToString.Length * 30
+                ggb.DrawString((fa2 * -1).ToString, fnt, Brushes.Black, n - haba2 - haba1 - 30, 23)
             End If
 
-            ggb.DrawString("x", fnmoji, Brushes.Black, n - kota3 - kota1 - 60, 15)
-            ggb.DrawString(str1, fnt, Brushes.Black, n - kota3 - kota1 - k - 60, 23)
+            ggb.DrawString("x", fnmoji, Brushes.Black, n - haba2 - haba1 - 60, 15)
+            ggb.DrawString(str1, fnt, Brushes.Black, n - haba2 - haba1 - k - 60, 23)
             ggb.DrawString(da1.ToString, fnt, Brushes.Black, n + 30, 23)
             g.DrawImage(bunvas, tagetrectangle, sorace, GraphicsUnit.Pixel)
             gg.DrawImage(mgaa, 0, 105, 500, 260)
@@ -225,29 +225,29 @@ Public Class Form83
             ggb.FillRectangle(Brushes.White, 0, 0, 645, 111)
             If fa1 = 0 And ba1 = 0 Then
                 ggb.DrawString("0=", fnt, Brushes.Black, n - 30, 23)
-                kota1 = str5.Length * 30
+                haba1 = str5.Length * 30
                 ggb.DrawString(str5, fnt, Brushes.Black, n + 30, 23)
-                ggb.DrawString("x", fnmoji, Brushes.Black, n + kota1 + 30, 15)
-                ggb.DrawString(str2, fnt, Brushes.Black, n + kota1 + 60, 23)
+                ggb.DrawString("x", fnmoji, Brushes.Black, n + haba1 + 30, 15)
+                ggb.DrawString(str2, fnt, Brushes.Black, n + haba1 + 60, 23)
 
             Else
                 k = str1.Length * 30
                 ggb.DrawString("=", fnt, Brushes.Black, n, 23)
 
-                kota1 = str3.Length * 30
-                ggb.DrawString(str3, fnt, Brushes.Black, n - kota1, 23)
+                haba1 = str3.Length * 30
+                ggb.DrawString(str3, fnt, Brushes.Black, n - haba1, 23)
 
                 If fa1 = 0 Then
                 Else
-                    ggb.DrawString("x", fnmoji, Brushes.Black, n - kota1 - 30, 15)
-                    ggb.DrawString(str1, fnt, Brushes.Black, n - kota1 - k - 30, 23)
+                    ggb.DrawString("x", fnmoji, Brushes.Black, n - haba1 - 30, 15)
+                    ggb.DrawString(str1, fnt, Brushes.Black, n - haba1 - k - 30, 23)
                 End If
 
 
-                kota1 = str5.Length * 30
+                haba1 = str5.Length * 30
                 ggb.DrawString(str5, fnt, Brushes.Black, n + 30, 23)
-                ggb.DrawString("x", fnmoji, Brushes.Black, n + kota1 + 30, 15)
-                ggb.DrawString(str2, fnt, Brushes.Black, n + kota1 + 60, 23)
+                ggb.DrawString("x", fnmoji, Brushes.Black, n + haba1 + 30, 15)
+                ggb.DrawString(str2, fnt, Brushes.Black, n + haba1 + 60, 23)
             End If
             g.DrawImage(bunvas, tagetrectangle, sorace, GraphicsUnit.Pixel)
             gg.DrawImage(mgaa, 0, 105, 500, 260)
@@ -284,8 +284,8 @@ Public Class Form83
         If fa1 = 0 And ba1 = 0 Then
             ggb.DrawString("=", fnt, Brushes.Black, n, 23)
             ggb.DrawString("x", fnmoji, Brushes.Black, n - 30, 15)
-            kota1 = str5.Length * 30
-            ggb.DrawString(str5, fnt, Brushes.Black, n - kota1 - 30, 23)
+            haba1 = str5.Length * 30
+            ggb.DrawString(str5, fnt, Brushes.Black, n - haba1 - 30, 23)
 
             ' An empty right-hand constant is shown as "0".
             If str2 = "" Then
@@ -301,8 +301,8 @@ Public Class Form83
             If fa1 = 0 Then
             Else
                 ggb.DrawString("x", fnmoji, Brushes.Black, n - k - 30 - 30, 15)
-                kota1 = str1.Length * 30
-                ggb.DrawString(str1, fnt, Brushes.Black, n - k - kota1 - 60, 23)
+                haba1 = str1.Length * 30
+                ggb.DrawString(str1, fnt, Brushes.Black, n - k - haba1 - 60, 23)
 
             End If
 
@@ -323,8 +323,8 @@ Public Class Form83
             If ba1 = 0 Then
                 str3 = ""
             End If
-            kota1 = str2.Length * 30
-            ggb.DrawString(str3, fnt, Brushes.Black, n + kota1 + 30, 23)
+            haba1 = str2.Length * 30
+            ggb.DrawString(str3, fnt, Brushes.Black, n + haba1 + 30, 23)
 
         End If
 
