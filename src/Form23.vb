@@ -18,9 +18,9 @@ Public Class Form23
     Dim fnt2 As New Font("ＭＳ Ｐゴシック", 30) : Dim rnd As New Random
     Private Sub Form23_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Form21.PictureBox1 must already hold an image.
-        Dim img12 As Bitmap = New Bitmap(Form21.PictureBox1.Image)
+        Dim imgf21 As Bitmap = New Bitmap(Form21.PictureBox1.Image)
         g13.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-        g13.DrawImage(img12, 0, 0, 400, 80)
+        g13.DrawImage(imgf21, 0, 0, 400, 80)
         PictureBox2.Image = img13
     End Sub
 

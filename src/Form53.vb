@@ -18,9 +18,9 @@ Public Class Form53
     Dim fnt2 As New Font("ＭＳ Ｐゴシック", 30) : Dim rnd As New Random
     Private Sub Form53_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Form51.PictureBox1 must already hold an image.
-        Dim img12 As Bitmap = New Bitmap(Form51.PictureBox1.Image)
+        Dim imgf51 As Bitmap = New Bitmap(Form51.PictureBox1.Image)
         g13.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-        g13.DrawImage(img12, 0, 0, 400, 80)
+        g13.DrawImage(imgf51, 0, 0, 400, 80)
         PictureBox2.Image = img13
     End Sub
 

@@ -14,10 +14,10 @@ Public Class Form63
     Dim fnt2 As New Font("ＭＳ Ｐゴシック", 30) : Dim rnd As New Random
     Private Sub Form63_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Form61.PictureBox1 must already hold an image.
-        Dim img12 As Bitmap = New Bitmap(Form61.PictureBox1.Image)
+        Dim imgf61 As Bitmap = New Bitmap(Form61.PictureBox1.Image)
         g13.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-        g13.DrawImage(img12, 0, 0, 400, 80)
-        img12.Dispose()
+        g13.DrawImage(imgf61, 0, 0, 400, 80)
+        imgf61.Dispose()
         PictureBox2.Image = img13
     End Sub
 

@@ -25,10 +25,10 @@ Public Class Form73
     Private Sub Form73_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Form71's PictureBox1 must already hold an image when this form loads.
-        Dim img111 As New Bitmap(Form71.PictureBox1.Image)      '作りたいグラフの準備
+        Dim imgf71 As New Bitmap(Form71.PictureBox1.Image)      '作りたいグラフの準備
         g13.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        g13.DrawImage(img111, 0, 0, 400, 80)
-        img111.Dispose()
+        g13.DrawImage(imgf71, 0, 0, 400, 80)
+        imgf71.Dispose()
         PictureBox2.Image = img13
 
     End Sub

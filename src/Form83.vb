@@ -22,11 +22,11 @@ Public Class Form83
 
     Private Sub Form83_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Form81.PictureBox1.Image must already hold an image when this form loads.
-        Dim pctbmp As New Bitmap(Form81.PictureBox1.Image)
+        Dim imgf81 As New Bitmap(Form81.PictureBox1.Image)
         g13.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         ' The image is drawn 400 px wide into the 350 px img13, so only its left 350 px appear.
-        g13.DrawImage(pctbmp, 0, 0, 400, 80)
-        pctbmp.Dispose()
+        g13.DrawImage(imgf81, 0, 0, 400, 80)
+        imgf81.Dispose()
         PictureBox2.Image = img13
     End Sub
 
